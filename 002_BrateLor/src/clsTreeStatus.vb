@@ -1,0 +1,6 @@
+Public Class clsTreeStatus
+
+    Public Key As String
+    Public Status As Boolean
+
+End Class
