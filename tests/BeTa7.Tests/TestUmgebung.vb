@@ -45,4 +45,24 @@ Public Module TestUmgebung
         Return db
     End Function
 
+    ''' <summary>
+    ''' Creates (or overwrites) the business database Datenbank from the program's own creation script
+    ''' beta7_db with the business name Betriebsname, and returns a connector loaded with it.
+    ''' </summary>
+    Public Function NeuerTestBetrieb(Datenbank As String, Optional Betriebsname As String = "Testbetrieb") As BeTa7_DB_Connector.clsDB_Connector
+        Dim strSkript As String = IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "beta7_db.sql"))
+        strSkript = strSkript.Replace("<BETA7DBPLATZHALTER>", Datenbank).Replace("<BETA7BETRIEBSNAMEPLATZHALTER>", Betriebsname)
+        Dim db As BeTa7_DB_Connector.clsDB_Connector = NeueVerbindung("")
+        If Not db.SQLCommand(strSkript) Then Throw New InvalidOperationException("Betriebsdatenbank nicht angelegt")
+        db.DBSchliessen()
+        Return NeueVerbindung(Datenbank)
+    End Function
+
+    ''' <summary>Drops a test database; errors are ignored.</summary>
+    Public Sub TestBetriebLoeschen(Datenbank As String)
+        Dim db As BeTa7_DB_Connector.clsDB_Connector = NeueVerbindung("")
+        db.SQLCommand("DROP DATABASE IF EXISTS `" & Datenbank & "`")
+        db.DBSchliessen()
+    End Sub
+
 End Module
