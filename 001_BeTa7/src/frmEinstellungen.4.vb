@@ -48,7 +48,7 @@ Partial Public Class frmEinstellungen
 
     Private Sub chkProdis_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkProdis.CheckedChanged
         If chkProdis.Checked = True Then
-            lblUeberschriftDatenbankanbindung.Text = Ersetze(lblUeberschriftDatenbankanbindung.Text, "BeTa7", "ProdIS-Plant")
+            lblUeberschriftDatenbankanbindung.Text = Zusatzfunktionen.Ersetze(lblUeberschriftDatenbankanbindung.Text, "BeTa7", "ProdIS-Plant")
             rbuDBSMySQL.Checked = True
             rbuDBSMySQL.Enabled = False
             blnHinweisDBNeuLaden = True
@@ -58,7 +58,7 @@ Partial Public Class frmEinstellungen
             txtMySQLBenutzernamen.Text = "root"
             txtMySQLPasswort.Text = "<PRODIS_DB_PASSWORD>"
         Else
-            lblUeberschriftDatenbankanbindung.Text = Ersetze(lblUeberschriftDatenbankanbindung.Text, "ProdIS-Plant", "BeTa7")
+            lblUeberschriftDatenbankanbindung.Text = Zusatzfunktionen.Ersetze(lblUeberschriftDatenbankanbindung.Text, "ProdIS-Plant", "BeTa7")
             rbuDBSMySQL.Enabled = True
             rbuDBSMySQL.Checked = True
             blnHinweisDBNeuLaden = True

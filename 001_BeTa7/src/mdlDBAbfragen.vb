@@ -1,6 +1,13 @@
 Imports BrateLor
 Imports BeTa7_DB_Connector
 
+'Datenbankarten, wie clsDB_Connector.DBArt sie kennt (1 = MySQL, 3 = Access)
+Public Enum e_DB_Art
+    MySQL = 1
+    OLEDB = 2
+    ACCESS = 3
+End Enum
+
 Module mdlDBAbfragen
     Private Zusatzfunktionen As New BrateLor.clsZusatz()
 
