@@ -457,7 +457,7 @@ Public Class frmZentral
         ' Pakt aus Instanz erzeugen
         ' Objekt erzeugen
 
-        DatenEingabePBL = New BeTaDatenEingabe032
+        DatenEingabePBL = New TimeEntryForm
 
         ' Zustäzliche Objektparameter anpassen...
         With DatenEingabePBL

@@ -11,7 +11,7 @@ Module mdlVariablen
     Public DatenEingabeDD As BeTaClassLibrary01.BeTaDatenEingabe01
     Public DatenEingabeBL As BeTaClassLibrary01.BeTaDatenEingabe02
     Public DatenEingabePDD As BeTaClassLibrary01.BeTaDatenEingabe031
-    Public DatenEingabePBL As BeTaClassLibrary01.BeTaDatenEingabe032
+    Public DatenEingabePBL As BeTaClassLibrary01.TimeEntryForm
     Public DatenKorrekturTK As BeTaClassLibrary01.BeTaDatenKorrektur01
     Public DatenAuswertungTB As BeTa_ClassLibrary02.BeTaDatenAuswertung01
     Public DatenAuswertungST As BeTa_ClassLibrary02.BeTaDatenAuswertung01

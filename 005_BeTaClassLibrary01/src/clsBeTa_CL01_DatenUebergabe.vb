@@ -6,9 +6,9 @@ Option Explicit On
 Public Class clsBeTa_CL01_DatenUebergabe
 
 
-	Public Property DbType As Integer
+	Public Property DBArt As Integer
 		Get
-			DbType = intDBArt
+			DBArt = intDBArt
 		End Get
 		Set(value As Integer)
 			intDBArt = value

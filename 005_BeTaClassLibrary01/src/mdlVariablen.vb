@@ -41,6 +41,16 @@ Module mdlVariablen
     Public intRand As Integer = 10
 
 
+    ''' <summary>
+    ''' Nutzungsarten von BeTa (Einstellungen.BeTaBenutzung, system.intBeTaBenutzung): 1 Personal
+    ''' oder Kulturen/Standortverteilung, 2 Personeneinsatz Standardmodus, 3 Kulturen/Standortverteilung.
+    ''' </summary>
+    Public Enum EnumBeTaNutzung
+        SaFaMit = 1
+        SaFaOhne = 2
+        Standort = 3
+    End Enum
+
     '---------------------Eingabe: Einstellungen und einstellungsblock für die Wahl des Modus für die Logik der Eingabe
     Public strEingabeModus As String = ""
     Public Eingabedaten As New BrateLor.clsEingabeDaten
