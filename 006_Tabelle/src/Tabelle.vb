@@ -264,7 +264,7 @@ Public Class clsExcelUebergabe
             End If
             ' The leading apostrophe makes Excel store the heading as text, even if it looks like
             ' a number or date.
-            xlWS.Range(ExcelZelle).Value = "'" & Tabelle.Spaltenueberschrift(intSpalte)
+            xlWS.Range(ExcelZelle).Value = "'" & Tabelle.UeberschriftText(intSpalte)
 
         Next
 

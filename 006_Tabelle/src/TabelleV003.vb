@@ -34,6 +34,21 @@ Public Class Tabelle
     Dim cmsSichtbar As System.Windows.Forms.ContextMenuStrip
     Private WithEvents tsmAbsteigend As System.Windows.Forms.ToolStripMenuItem
     Private WithEvents tsmAufsteigend As System.Windows.Forms.ToolStripMenuItem
+
+    Public Sub New()
+        MyBase.New()
+        ' Legt die Kontextmenüs und die Felder an, die CreateKontextMenuSichtbar, die
+        ' Kontextmenü-Properties und die Klicks auf die Spaltenköpfe voraussetzen.
+        ReDim strTextKontextMenueSichtbar(0)
+        ReDim blnKontextMenueSichtbar(0)
+        cmsSichtbar = New System.Windows.Forms.ContextMenuStrip
+        cmsSortierung = New System.Windows.Forms.ContextMenuStrip
+        tsmAufsteigend = New System.Windows.Forms.ToolStripMenuItem("Aufsteigend sortieren")
+        tsmAbsteigend = New System.Windows.Forms.ToolStripMenuItem("Absteigend sortieren")
+        cmsSortierung.Items.Add(tsmAufsteigend)
+        cmsSortierung.Items.Add(tsmAbsteigend)
+    End Sub
+
     'Kontextmenüs
     Public Sub CreateKontextMenuSichtbar()
         Dim i As Integer
