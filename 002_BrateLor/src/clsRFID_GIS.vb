@@ -64,7 +64,9 @@ Public Class clsRFID_GIS
 
     Private Sub backgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         ' Event auslösen, wenn BGW sich selbst aufgrund eines ausgelesenen Files stoppt
-        If intBGWStopGrund = 0 Then
+        If e.Error IsNot Nothing Then 'Fehler beim Ansteuern des Geräts (z.B. DLL fehlt): Lesen abbrechen
+            RaiseEvent Abbruch()
+        ElseIf intBGWStopGrund = 0 Then
             RaiseEvent received(eventMsg)
         Else
             Select Case intBGWStopGrund
@@ -968,7 +970,7 @@ Public Class clsRFID_GIS
                                     For X = 3 To 0 Step -1
                                         Dim A$ = Chr(TD(X))
                                         If Asc(A$) > Asc("9") Or Asc(A$) < Asc("0") Then
-                                            A$ = "0"
+                                            A$ = " "
                                         End If
                                         drahtwurm = drahtwurm & A$
                                     Next

@@ -28,8 +28,7 @@ Public Class clsSonderfunktionenListe
         For intI = 0 To strZeilen.GetUpperBound(0)
             strFelder = strZeilen(intI).Split(",")
             If strFelder.GetUpperBound(0) = 4 Then
-                strFelder(2) = Zusatzfunktionen.Ersetze(strFelder(2), ".", ",")
-                sfnSonderfunktionen.Add(Zusatzfunktionen.CInt2(strFelder(0)), strFelder(1), Zusatzfunktionen.CDbl2(strFelder(2)), strFelder(3), Zusatzfunktionen.CInt2(strFelder(4)))
+                sfnSonderfunktionen.Add(Zusatzfunktionen.CInt2(strFelder(0)), strFelder(1), Val(strFelder(2)), strFelder(3), Zusatzfunktionen.CInt2(strFelder(4)))
             End If
         Next
     End Sub
