@@ -118,6 +118,7 @@ Public Class frmBetriebsInfos
         Select Case intDBArt1
             Case 1 'MySQL
                 DB_Connection1.Server = mdlVariablen.strServer
+                DB_Connection1.Port = mdlVariablen.strPort
                 DB_Connection1.User = mdlVariablen.strUser
                 DB_Connection1.Passwort = mdlVariablen.strPasswort
                 DB_Connection1.Datenbank = mdlVariablen.strDatenbank

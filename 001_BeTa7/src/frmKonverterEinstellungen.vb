@@ -78,7 +78,7 @@ Public Class frmKonverterEinstellungen
 
         'Verbindung zur BeTa7-Datenbank Prüfen
         If blnDBVerbindung2OK = False Then
-            DB_Schliessen()
+            DB_Connection2.DBSchliessen()
         End If
 
         'Verbindung zur BeTa7-Datenbank aufbauen
@@ -167,7 +167,7 @@ Public Class frmKonverterEinstellungen
             ' Open windows are closed before the shared connections are rebuilt, so no window
             ' keeps working against the old database.
             Zentralform.AlleFensterSchliessen()
-            Zentralform.DatenbankVerbindungenHerstellen(False)
+            Zentralform.DatenbankVerbindungenHerstellen(True)
 
             Me.Close()
         End If
@@ -500,7 +500,7 @@ Public Class frmKonverterEinstellungen
         ' The script resource carries two placeholders, which are replaced before it is sent as
         ' one command. The database name is the already sanitised text from lblDatenbank.
         strBefehl = Zusatzfunktionen.Ersetze(strBefehl, "<BETA7DBPLATZHALTER>", lblDatenbank.Text)
-        strBefehl = Zusatzfunktionen.Ersetze(strBefehl, "<BETA7BETRIEBSNAMEPLATZHALTER>", txtBetriebsname.Text)
+        strBefehl = Zusatzfunktionen.Ersetze(strBefehl, "<BETA7BETRIEBSNAMEPLATZHALTER>", SQLText(txtBetriebsname.Text))
 
         If DB_Connection2.SQLCommand(strBefehl) = False Then
             lblMeldung.ForeColor = Color.Red
@@ -1001,7 +1001,7 @@ Public Class frmKonverterEinstellungen
             lblMeldung.Text = My.Resources.TexteAllgemein.strKonvTaetigkeitsEingabenOK
         Else
             lblMeldung.ForeColor = Color.Red
-            lblMeldung.Text = My.Resources.TexteAllgemein.strKonvTaetigkeitsEingabenOK
+            lblMeldung.Text = My.Resources.TexteAllgemein.strKonvTaetigkeitsEingabenFehler
         End If
 
         Return Ergebnis

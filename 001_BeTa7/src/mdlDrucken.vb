@@ -204,7 +204,7 @@ Module mdlDrucken
 
         ' The heading is counted and drawn even when no rows match, so an empty section still
         ' shows its title and still gets its own page.
-        DruckeText("Barcodes: " & My.Resources.TexteAllgemein.PersonalName, Font_Überschrift, dblTop_Text, e, intInterneDruckDokumentPosition, 12)
+        DruckeText("Barcodes: " & KategorienDaten.PersonalName, Font_Überschrift, dblTop_Text, e, intInterneDruckDokumentPosition, 12)
         If intPersonalAnzahl = 0 Then
             Exit Sub
         End If
@@ -254,7 +254,7 @@ Module mdlDrucken
         ' Anzahl aller Kulturen
         intKulturenAnzahl = drwKulturen.GetUpperBound(0) + 1
 
-        DruckeText("Barcodes: " & My.Resources.TexteAllgemein.KulturenName, Font_Überschrift, dblTop_Text, e, intInterneDruckDokumentPosition, 12)
+        DruckeText("Barcodes: " & KategorienDaten.KulturenName, Font_Überschrift, dblTop_Text, e, intInterneDruckDokumentPosition, 12)
         If intKulturenAnzahl = 0 Then
             Exit Sub
         End If
@@ -300,7 +300,7 @@ Module mdlDrucken
         ' Anzahl aller Standorte
         intStandortAnzahl = drwStandort.GetUpperBound(0) + 1
 
-        DruckeText("Barcodes: " & My.Resources.TexteAllgemein.StandorteName, Font_Überschrift, dblTop_Text, e, intInterneDruckDokumentPosition, 12)
+        DruckeText("Barcodes: " & KategorienDaten.StandorteName, Font_Überschrift, dblTop_Text, e, intInterneDruckDokumentPosition, 12)
         If intStandortAnzahl = 0 Then
             Exit Sub
         End If
@@ -345,7 +345,7 @@ Module mdlDrucken
         ' Anzahl aller Tätigkeiten
         intTaetigkeitenAnzahl = drwTaetigkeiten.GetUpperBound(0) + 1
 
-        DruckeText("Barcodes: " & My.Resources.TexteAllgemein.TaetigkeitenName, Font_Überschrift, dblTop_Text, e, intInterneDruckDokumentPosition, 12)
+        DruckeText("Barcodes: " & KategorienDaten.TaetigkeitenName, Font_Überschrift, dblTop_Text, e, intInterneDruckDokumentPosition, 12)
         If intTaetigkeitenAnzahl = 0 Then
             Exit Sub
         End If
@@ -389,7 +389,7 @@ Module mdlDrucken
         ' Anzahl aller Materialien
         intMaterialAnzahl = drwMaterial.GetUpperBound(0) + 1
 
-        DruckeText("Barcodes: " & My.Resources.TexteAllgemein.MaterialName, Font_Überschrift, dblTop_Text, e, intInterneDruckDokumentPosition, 12)
+        DruckeText("Barcodes: " & KategorienDaten.MaterialName, Font_Überschrift, dblTop_Text, e, intInterneDruckDokumentPosition, 12)
         If intMaterialAnzahl = 0 Then
             Exit Sub
         End If
@@ -481,7 +481,7 @@ Module mdlDrucken
             Else
                 'rechte Spalte
                 dblLeft_Text = e.MarginBounds.Left + e.MarginBounds.Width - RechteSpalteAbstandRechts
-                dblWidth_Text = e.MarginBounds.Right - RechteSpalteAbstandRechts
+                dblWidth_Text = RechteSpalteAbstandRechts
             End If
 
             Dim dblTop As Double = e.MarginBounds.Top
