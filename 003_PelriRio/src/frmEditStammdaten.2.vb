@@ -67,7 +67,7 @@ Partial Public Class frmEditStammdaten
     ''' Chooses the visible panel by bringing exactly one of the stacked panels to the front, then
     ''' fills it from the AenderungsArt, Kategorie and Gruppe properties.
     ''' </summary>
-    Private Sub frmEditStammdaten_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmEditStammdaten_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Must run before the title substitutions below, which insert the category names read
         ' here.
         KategorienDatenAusDBLesen(KategorienDaten)

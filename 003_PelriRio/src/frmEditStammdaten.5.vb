@@ -5,18 +5,6 @@ Imports BrateLor
 Partial Public Class frmEditStammdaten
     Inherits Form
 
-    ''' <summary>
-    ''' Doubles backslashes and single quotes so the text can sit inside a single-quoted SQL
-    ''' literal. Nothing becomes an empty string, so the surrounding quotes still form a valid
-    ''' literal.
-    ''' </summary>
-    Private Shared Function SqlText(ByVal strWert As String) As String
-        If strWert Is Nothing Then Return ""
-        ' Backslashes are doubled first. The quote step adds no backslashes, so neither step
-        ' undoes the other.
-        Return strWert.Replace("\", "\\").Replace("'", "''")
-    End Function
-
     Private Function SpeichernNeuPersonalGruppe() As Boolean
         Dim intBarcode As Integer
         Dim strSQL As String

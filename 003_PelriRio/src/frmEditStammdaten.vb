@@ -59,7 +59,7 @@ Partial Public Class frmEditStammdaten
 #Region "Variabeln"
 
     'Die folgenden Variabeln beziehen sich auf das Formular
-    Private Zusatzfunktionen As clsZusatz         'Enthält die Zusatzfunktionen, z.B. für die Possitionierung
+    Private Zusatzfunktionen As New clsZusatz       'Enthält die Zusatzfunktionen, z.B. für die Possitionierung
     'Die folgenden   Variabeln hinzugefügt im Zuge der Formulareditors für variable Formulare
     Private Standorteverteilung As frmEditStandortverteilung 'Ist das Formular, auf dem alle möglichen Stammdaten - Unterstammdaten gepflegt werden können
     Private EditorVE As frmEditVE               'Bietet den Editor für die PFlege der Verpackungseinheiten
@@ -71,7 +71,7 @@ Partial Public Class frmEditStammdaten
     Private intKey As Integer
     Private blnGruppe As Boolean                                'Für die Überprüfung, ob es sich um eine Gruppe handelt
     'the Following variabeln are added for the editing of different categories
-    Private KategorienDaten As clsKategorienDaten
+    Private KategorienDaten As New clsKategorienDaten
 
     ''' <summary>
     ''' Dim at class level makes this Private, like the fields above it, and it starts as False.
