@@ -50,7 +50,7 @@ Public Module TestUmgebung
     ''' beta7_db with the business name Betriebsname, and returns a connector loaded with it.
     ''' </summary>
     Public Function NeuerTestBetrieb(Datenbank As String, Optional Betriebsname As String = "Testbetrieb") As BeTa7_DB_Connector.clsDB_Connector
-        Dim strSkript As String = IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "beta7_db.sql"))
+        Dim strSkript As String = IO.File.ReadAllText(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(TestUmgebung).Assembly.Location), "beta7_db.sql"))
         strSkript = strSkript.Replace("<BETA7DBPLATZHALTER>", Datenbank).Replace("<BETA7BETRIEBSNAMEPLATZHALTER>", Betriebsname)
         Dim db As BeTa7_DB_Connector.clsDB_Connector = NeueVerbindung("")
         If Not db.SQLCommand(strSkript) Then Throw New InvalidOperationException("Betriebsdatenbank nicht angelegt")
