@@ -939,7 +939,7 @@ Public Class BeTaStammdaten
         Select Case intKategorie
             Case 1
                 ' verschieben
-                strSQL = "Update Personal Set UeberID = " & CStr(intNeueGruppe) & " Where PersonalID = " & CStr(intKey)
+                strSQL = "Update personal Set UeberID = " & CStr(intNeueGruppe) & " Where PersonalID = " & CStr(intKey)
                 blnOK = DB_Connection.SQLCommand(strSQL)
                 If blnOK = False Then
                     MsgBox(My.Resources.TexteAllgemein.strFehlerUebertragung, MsgBoxStyle.Exclamation, My.Resources.TexteAllgemein.strFehler)
@@ -949,7 +949,7 @@ Public Class BeTaStammdaten
                 End If
             Case 2
                 ' verschieben
-                strSQL = "Update Kulturen Set UeberID = " & CStr(intNeueGruppe) & " Where KulturID = " & CStr(intKey)
+                strSQL = "Update kulturen Set UeberID = " & CStr(intNeueGruppe) & " Where KulturID = " & CStr(intKey)
                 blnOK = DB_Connection.SQLCommand(strSQL)
                 If Not blnOK Then
                     MsgBox(My.Resources.TexteAllgemein.strFehlerUebertragung, MsgBoxStyle.Exclamation, My.Resources.TexteAllgemein.strFehler)
@@ -959,7 +959,7 @@ Public Class BeTaStammdaten
                 End If
             Case 3
                 ' verschieben
-                strSQL = "Update Standorte Set UeberID = " & CStr(intNeueGruppe) & " Where StandortID = " & CStr(intKey)
+                strSQL = "Update standorte Set UeberID = " & CStr(intNeueGruppe) & " Where StandortID = " & CStr(intKey)
                 blnOK = DB_Connection.SQLCommand(strSQL)
                 If Not blnOK Then
                     MsgBox(My.Resources.TexteAllgemein.strFehlerUebertragung, MsgBoxStyle.Exclamation, My.Resources.TexteAllgemein.strFehler)
@@ -969,7 +969,7 @@ Public Class BeTaStammdaten
                 End If
             Case 4
                 ' verschieben
-                strSQL = "Update StdTaetigkeiten Set UeberID = " & CStr(intNeueGruppe) & " Where StdTaetigkeitID = " & CStr(intKey)
+                strSQL = "Update stdtaetigkeiten Set UeberID = " & CStr(intNeueGruppe) & " Where StdTaetigkeitID = " & CStr(intKey)
                 blnOK = DB_Connection.SQLCommand(strSQL)
                 If Not blnOK Then
                     MsgBox(My.Resources.TexteAllgemein.strFehlerUebertragung, MsgBoxStyle.Exclamation, My.Resources.TexteAllgemein.strFehler)
@@ -979,7 +979,7 @@ Public Class BeTaStammdaten
                 End If
             Case 5
                 ' verschieben
-                strSQL = "Update Material Set UeberID = " & CStr(intNeueGruppe) & " Where MaterialID = " & CStr(intKey)
+                strSQL = "Update material Set UeberID = " & CStr(intNeueGruppe) & " Where MaterialID = " & CStr(intKey)
                 blnOK = DB_Connection.SQLCommand(strSQL)
                 If Not blnOK Then
                     MsgBox(My.Resources.TexteAllgemein.strFehlerUebertragung, MsgBoxStyle.Exclamation, My.Resources.TexteAllgemein.strFehler)

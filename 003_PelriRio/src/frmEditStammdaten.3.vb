@@ -355,7 +355,8 @@ Partial Public Class frmEditStammdaten
 
     Private Sub cmdOK_Click(sender As System.Object, e As System.EventArgs) Handles cmdOK.Click
 
-        AbgleichKulturbeginnKulturendeStandortverteilungen()
+        ' Nur beim Bearbeiten einer Kultur ist intKey eine KulturID, deren Standortverteilungen angepasst werden
+        If intKategorie = 2 And intAenderungsArt = 2 And Not blnGruppe Then AbgleichKulturbeginnKulturendeStandortverteilungen()
 
         If SpeichernVerteiler() Then
             If blnAnzeigeAktualisieren Then RaiseEvent AnzeigeAktualisieren(intKategorie)

@@ -305,8 +305,8 @@ Partial Public Class frmEditStammdaten
         ' 2050-01-01. This insert runs even if the group insert above failed, so it can point at a
         ' KulturID that was never stored.
         strSQL = "Insert Into kulturstandorte (KulturID,StandortID,Beginn,Ende,ID,LetzteAenderung) " &
-                 "Values (" & NewInt & ",1000,'" & "1950-01-01" & "','" & "2050-01-01" & "'," &
-                     ID & ",'" & MySQLDateTime(Now) & "') "
+                 "Values (" & NewInt & ",1000,'" & "1950-01-01" & "','" & "2050-01-01" & "','" &
+                     ID & "','" & MySQLDateTime(Now) & "') "
 
         If DB_Connection.SQLCommand(strSQL) = False Then
             MsgBox(My.Resources.TexteAllgemein.strFehlerUebertragung, MsgBoxStyle.Exclamation, My.Resources.TexteAllgemein.strFehler)
@@ -517,8 +517,8 @@ Partial Public Class frmEditStammdaten
         ' location group. The same dates apply, and this insert also runs after a failed first
         ' insert.
         strSQL = "Insert Into kulturstandorte (KulturID,StandortID,Beginn,Ende,ID,LetzteAenderung) " &
-                 "Values (1000," & NewInt & ",'" & "1950-01-01" & "','" & "2050-01-01" & "'," &
-                     ID & ",'" & MySQLDateTime(Now) & "') "
+                 "Values (1000," & NewInt & ",'" & "1950-01-01" & "','" & "2050-01-01" & "','" &
+                     ID & "','" & MySQLDateTime(Now) & "') "
 
         If DB_Connection.SQLCommand(strSQL) = False Then
             MsgBox(My.Resources.TexteAllgemein.strFehlerUebertragung, MsgBoxStyle.Exclamation, My.Resources.TexteAllgemein.strFehler)

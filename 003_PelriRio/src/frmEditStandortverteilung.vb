@@ -509,10 +509,8 @@ Public Class frmEditStandortverteilung
             Case "lblFlaeche"
 
                 lblFlaeche(txtEdit.Index).Text = txtEdit.Text & " m²"
-                ' The label shows the text as typed, while the array and database get the CInt2
-                ' result. The two can differ until the list is re-read.
-                Standortverteilung(txtEdit.Index).Flaeche = Zusatzfunktionen.CInt2(txtEdit.Text)
-                strSQL = "Update kulturstandorte Set Flaeche = " & Standortverteilung(txtEdit.Index).Flaeche _
+                Standortverteilung(txtEdit.Index).Flaeche = Zusatzfunktionen.CSng2(txtEdit.Text)
+                strSQL = "Update kulturstandorte Set Flaeche = " & Zusatzfunktionen.PunktAusKomma(Standortverteilung(txtEdit.Index).Flaeche) _
                     & " Where KulturStandortID = " & Standortverteilung(txtEdit.Index).KulturStandortID
                 If Not DB_Connection.SQLCommand(strSQL) Then
                     MsgBox(My.Resources.TexteAllgemein.strFehlerUebertragung, MsgBoxStyle.Exclamation, My.Resources.TexteAllgemein.strFehler)
