@@ -242,7 +242,8 @@ Public Class clsDB_Connector
                 SQLSelect = Access.SQLSelect(strSQL, datTabelle)
 
             Case Else
-                SQLSelect = CBool(My.Resources.TexteAllgemein.strHinweisKeineDBVerbindung)
+                Call MsgBox(My.Resources.TexteAllgemein.strHinweisKeineDBVerbindung, MsgBoxStyle.Exclamation)
+                SQLSelect = False
 
         End Select
     End Function

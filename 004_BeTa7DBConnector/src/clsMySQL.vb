@@ -141,7 +141,8 @@ Public Class clsMySQL
                 End If
             End If
         Else
-            objDBVersion = New bhcl.clsVersionsNummer(0, 0)
+            'ohne lesbare Tabelle system keine Betriebsdatenbank (oder keine gewählt): nichts umbauen
+            Exit Sub
         End If
         '/////////////////////
 
@@ -1505,7 +1506,7 @@ Public Class clsMySQL
 
     Private Sub DatenSammelnTaetigkeiten(ByRef dtaUebergabe As DataTable)
 
-        SQLSelect("Select * from Taetigkeiten", dtaUebergabe)
+        SQLSelect("Select * from taetigkeiten", dtaUebergabe)
 
     End Sub
 
