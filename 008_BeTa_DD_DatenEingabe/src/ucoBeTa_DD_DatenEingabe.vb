@@ -243,7 +243,7 @@ Public Class ucoBeTa_DD_DatenEingabe
         End Set
     End Property
 
-    ''' <summary>Die Maske steht am linken Rand und lässt sich nicht weiter nach links schieben.</summary>
+    ''' <summary>Die Maske steht am linken Rand und wird nicht weiter nach links geschoben (vom Formular gesetzt).</summary>
     Public Property LinksStop As Boolean
         Get
             Return blnLinksStop
@@ -451,10 +451,12 @@ Public Class ucoBeTa_DD_DatenEingabe
         KnotenStatus = Liste.ToArray()
     End Sub
 
-    ''' <summary>Leert die Auswahl (auch den Bemerkungstext) und meldet die Änderung.</summary>
+    ''' <summary>
+    ''' Leert die Auswahl (auch den Bemerkungstext) und meldet die Änderung. Wie clsDatenAuswahl.Clear
+    ''' auch bei gesperrter Auswahl (unbekannte RFID-Karte: alle Eingaben leeren).
+    ''' </summary>
     Public Sub AuswahldatenLoeschen()
         Dim intVorher As Integer = AuswahlDaten.AnzahlDaten
-        If AuswahlDaten.Gesperrt Then Exit Sub
         AuswahlDaten.Clear()
         blnAnzeigeFuellen = True
         txtBemerkung.Text = ""
@@ -834,6 +836,13 @@ Public Class ucoBeTa_DD_DatenEingabe
         AuswahlGeaendert(True)
     End Sub
 
+    ''' <summary>Rechtsklick wählt den Knoten darunter (auf freier Fläche keinen) für das Kontextmenü.</summary>
+    Private Sub tvwDaten_MouseDown(sender As Object, e As MouseEventArgs) Handles tvwDaten.MouseDown
+        If e.Button = MouseButtons.Right And blnStammdatenModus Then
+            tvwDaten.SelectedNode = tvwDaten.GetNodeAt(e.Location)
+        End If
+    End Sub
+
     ''' <summary>StammdatenModus: einen Knoten ziehen.</summary>
     Private Sub tvwDaten_ItemDrag(sender As Object, e As ItemDragEventArgs) Handles tvwDaten.ItemDrag
         If Not blnStammdatenModus Then Exit Sub
@@ -949,8 +958,7 @@ Public Class ucoBeTa_DD_DatenEingabe
         If Not blnMaskeSchieben Then Exit Sub
         Dim intDelta As Integer = e.X - intMausStartX
         If intDelta = 0 Then Exit Sub
-        If intDelta < 0 And blnLinksStop Then Exit Sub
-        If intDelta > 0 Then blnLinksStop = False
+        ' LinksStop, LinksSchub und RechtsSchub verwaltet das Formular in seinem LocationChanged-Handler
         Me.Left = Math.Max(0, Me.Left + intDelta)
     End Sub
 
@@ -980,8 +988,15 @@ Public Class ucoBeTa_DD_DatenEingabe
     End Sub
 
     Private Sub ucoBeTa_DD_DatenEingabe_Resize(sender As Object, e As EventArgs) Handles Me.Resize
-        If intAnzeigeArt = 3 AndAlso AuswahlDaten.AnzahlDaten > 0 Then AusfuellenAnzeigeDatenauswahl()
+        If intAnzeigeArt <> 3 Then Exit Sub
+        panMaterial.Height = MaterialHoehe()
+        If AuswahlDaten.AnzahlDaten > 0 Then AusfuellenAnzeigeDatenauswahl()
     End Sub
+
+    ''' <summary>Höhe der Mengenzeilen: nach Schriftgröße, höchstens 40 % der Maske.</summary>
+    Private Function MaterialHoehe() As Integer
+        Return Math.Max(80, Math.Min(CInt(sngAnzeigeFontSize * 12), CInt(Me.Height * 0.4)))
+    End Function
 #End Region
 
 #Region "Darstellung"
@@ -1002,7 +1017,7 @@ Public Class ucoBeTa_DD_DatenEingabe
         tvwDaten.Visible = (intAnzeigeArt <> 2)
         txtBemerkung.Visible = (intAnzeigeArt = 2)
         panMaterial.Visible = (intAnzeigeArt = 3)
-        panMaterial.Height = Math.Max(80, CInt(sngGroesse * 12))
+        panMaterial.Height = MaterialHoehe()
         tvwDaten.ContextMenuStrip = If(blnStammdatenModus, cmsStammdaten, Nothing)
         tvwDaten.HideSelection = Not blnStammdatenModus
     End Sub

@@ -1,0 +1,196 @@
+Imports Xunit
+Imports System.Reflection
+Imports BeTa_DD_DatenEingabe
+
+''' <summary>
+''' Das Baum-Steuerelement ucoBeTa_DD_DatenEingabe (008), so wie die Fenster es benutzen: die
+''' Tätigkeitseingabe BeTaDatenEingabe01 (005) und die Stammdatenverwaltung BeTaStammdaten (003)
+''' werden wie im Hauptfenster als MDI-Kind geöffnet und lesen einen Testbetrieb in MariaDB.
+''' Klicks und Ablagen gehen über die Ereignis-Methoden des Baums (OnNodeMouseClick, OnDragDrop).
+''' </summary>
+Public Class BaumSteuerelementTests
+    Implements IDisposable
+
+#Region "Testumgebung"
+
+    Private Const TestDB As String = "t_baum008"
+    Private Verbindung As BeTa7_DB_Connector.clsDB_Connector
+    Private Hauptfenster As Form
+
+    Public Sub New()
+        Verbindung = NeuerTestBetrieb(TestDB)
+        ' Personal: Gruppe 1010 mit Untergruppe 1011, eine leere Gruppe 1012, Einträge darunter und oben
+        Verbindung.SQLCommand("INSERT INTO personal (PersonalID,Name,Vorname,UeberID,Gliederungspunkt,Aktuell) VALUES " &
+                              "(1010,'Team Nord','',0,1,1),(1011,'Gewächshaus','',1010,1,1),(1012,'Leer','',0,1,1)," &
+                              "(1001,'Meier','Anna',1010,0,1),(1002,'Huber','Paul',1011,0,1),(1003,'Roth','Eva',0,0,1),(1004,'Alt','Otto',0,0,0)")
+        Verbindung.SQLCommand("INSERT INTO kulturen (KulturID,Kulturname,Kulturbeginn) VALUES (1001,'Tomaten','2020-01-01'),(1002,'Gurken','2020-01-01')")
+        Verbindung.SQLCommand("INSERT INTO standorte (StandortID,Standortname) VALUES (1001,'Haus 1'),(1002,'Haus 2')")
+        Verbindung.SQLCommand("INSERT INTO kulturstandorte (KulturID,StandortID,Beginn,Ende) VALUES (1001,1001,'2020-01-01','2040-01-01'),(1002,1002,'2020-01-01','2040-01-01')")
+        Verbindung.SQLCommand("INSERT INTO units (UnitID,UnitName,UnitKuerzel) VALUES (1001,'Kilogramm','kg')")
+        Verbindung.SQLCommand("INSERT INTO material (MaterialID,MaterialName,UnitID) VALUES (1001,'Dünger',1001)")
+
+        Hauptfenster = New Form With {.IsMdiContainer = True, .Width = 1200, .Height = 800}
+        Hauptfenster.Show()
+        Application.DoEvents()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f As Form In Hauptfenster.MdiChildren
+            f.Close()
+        Next
+        Hauptfenster.Close()
+        Application.DoEvents()
+        If BeTaClassLibrary01.mdlVariablen.blnDBVerbindungOK Then BeTaClassLibrary01.mdlDBAbfragen.DB_Schliessen()
+        If PelriRio.mdlVariablen.blnDBVerbindungOK Then PelriRio.mdlVariablen.DB_Connection.DBSchliessen()
+        PelriRio.mdlVariablen.blnDBVerbindungOK = False
+        Verbindung.DBSchliessen()
+        TestBetriebLoeschen(TestDB)
+    End Sub
+
+    ''' <summary>Tätigkeitseingabe öffnen wie frmZentral (Verbindungsdaten über clsBeTa_CL01_DatenUebergabe).</summary>
+    Private Function EingabeOeffnen() As BeTaClassLibrary01.BeTaDatenEingabe01
+        Dim Uebergabe As New BeTaClassLibrary01.clsBeTa_CL01_DatenUebergabe With {
+            .DBArt = 1, .Server = DBServer, .Port = CStr(DBPort), .User = DBUser, .Passwort = DBPasswort, .Datenbank = TestDB, .ProdisModus = False}
+        Return Oeffnen(New BeTaClassLibrary01.BeTaDatenEingabe01)
+    End Function
+
+    Private Function Oeffnen(Of T As Form)(Fenster As T) As T
+        Fenster.MdiParent = Hauptfenster
+        Fenster.Visible = True
+        Fenster.SetBounds(0, 0, 1150, 700)
+        Application.DoEvents()
+        Return Fenster
+    End Function
+
+    ''' <summary>Linksklick auf den Knoten mit dem Namen strKnoten, wie ihn der Baum meldet.</summary>
+    Private Sub Klicken(uco As ucoBeTa_DD_DatenEingabe, strKnoten As String)
+        uco.tvwDaten.ExpandAll()
+        Dim Knoten As TreeNode = uco.tvwDaten.Nodes.Find(strKnoten, True)(0)
+        Dim Methode As MethodInfo = GetType(TreeView).GetMethod("OnNodeMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic)
+        Methode.Invoke(uco.tvwDaten, {New TreeNodeMouseClickEventArgs(Knoten, MouseButtons.Left, 1, Knoten.Bounds.X + 4, Knoten.Bounds.Y + 2)})
+        Application.DoEvents()
+    End Sub
+
+    Private Function Namen(Knoten As TreeNodeCollection) As String
+        Return String.Join(",", Knoten.Cast(Of TreeNode).Select(Function(k) k.Name))
+    End Function
+
+#End Region
+
+    ''' <summary>
+    ''' Gruppen (Gliederungspunkt 1) mit ihren Einträgen über UeberID; ohne Key 1000, ohne leere
+    ''' Gruppe; aufgeklappte Gruppen bleiben nach dem Neuaufbau offen (KnotenStatusSpeichern).
+    ''' </summary>
+    <Fact>
+    Public Sub Eingabe_BaumAusGruppenUndEintraegen()
+        Dim f As BeTaClassLibrary01.BeTaDatenEingabe01 = EingabeOeffnen()
+        Dim Baum As TreeView = f.DatenPersonal.tvwDaten
+
+        Assert.Equal("G1010,E1003", Namen(Baum.Nodes))
+        Assert.Equal("G1011,E1001", Namen(Baum.Nodes("G1010").Nodes))
+        Assert.Equal("E1002", Namen(Baum.Nodes("G1010").Nodes("G1011").Nodes))
+        Assert.Equal("Paul Huber", Baum.Nodes("G1010").Nodes("G1011").Nodes(0).Text)
+
+        ' der Knotenstatus der letzten Sitzung (Registry) wird hier durch einen bekannten ersetzt
+        Baum.CollapseAll()
+        Baum.Nodes("G1010").Expand()
+        f.DatenPersonal.KnotenStatusSpeichern()
+        f.DatenPersonal.TreeviewDatenAnzeigen()
+        Assert.True(f.DatenPersonal.tvwDaten.Nodes("G1010").IsExpanded)
+        Assert.False(f.DatenPersonal.tvwDaten.Nodes("G1010").Nodes("G1011").IsExpanded)
+    End Sub
+
+    ''' <summary>
+    ''' Klick auf einen Eintrag und auf eine Gruppe füllt Datenauswahl mit Keys und Texten, ein
+    ''' zweiter Klick nimmt den Eintrag wieder heraus.
+    ''' </summary>
+    <Fact>
+    Public Sub Eingabe_AuswahlFuelltDatenauswahl()
+        Dim f As BeTaClassLibrary01.BeTaDatenEingabe01 = EingabeOeffnen()
+        Dim Auswahl As BrateLor.clsDatenAuswahl = f.DatenPersonal.Datenauswahl
+
+        Klicken(f.DatenPersonal, "E1003")
+        Klicken(f.DatenPersonal, "G1011")
+        Assert.Equal(2, Auswahl.AnzahlDaten)
+        Assert.Equal(1003, Auswahl(1).Key)
+        Assert.Equal("Eva Roth", Auswahl(1).Text)
+        Assert.Equal(1002, Auswahl(2).Key)
+        Assert.Equal("Paul Huber", Auswahl(2).Text)
+
+        Klicken(f.DatenPersonal, "E1003")
+        Assert.Equal(1, Auswahl.AnzahlDaten)
+        Assert.Equal(1002, Auswahl(1).Key)
+    End Sub
+
+    ''' <summary>
+    ''' Nutzungsart 1: ein Klick auf eine Kultur zeigt nur noch ihre Standorte, das Abwählen zeigt
+    ''' wieder alle (StandorteNachKulturAnzeigen / KeineAusgewaehltenDaten an BeTaDatenEingabe01).
+    ''' </summary>
+    <Fact>
+    Public Sub Nutzungsart1_KulturFiltertStandorte()
+        Verbindung.SQLCommand("UPDATE system SET intBeTaBenutzung = 1")
+        Dim f As BeTaClassLibrary01.BeTaDatenEingabe01 = EingabeOeffnen()
+        Assert.Equal("E1001,E1002", Namen(f.DatenStandorte.tvwDaten.Nodes))
+
+        Klicken(f.DatenKulturen, "E1002")
+        Assert.Equal("E1002", Namen(f.DatenStandorte.tvwDaten.Nodes))
+
+        Klicken(f.DatenKulturen, "E1002")
+        Assert.Equal("E1001,E1002", Namen(f.DatenStandorte.tvwDaten.Nodes))
+        ' die Standorte dürfen nun wieder die Kulturen filtern
+        Klicken(f.DatenStandorte, "E1001")
+        Assert.Equal("E1001", Namen(f.DatenKulturen.tvwDaten.Nodes))
+    End Sub
+
+    ''' <summary>Material: gewähltes Material mit Menge (Dezimalkomma) und Einheit aus der Einheitentabelle.</summary>
+    <Fact>
+    Public Sub Material_MengeUndEinheit()
+        Dim f As BeTaClassLibrary01.BeTaDatenEingabe01 = EingabeOeffnen()
+        Klicken(f.DatenMaterialeinsatz, "E1001")
+        Dim txtMenge As TextBox = CType(f.DatenMaterialeinsatz.panMaterial.Controls("txtMenge1001"), TextBox)
+        txtMenge.Text = "2,5"
+
+        Dim Auswahl As BrateLor.clsDatenAuswahl = f.DatenMaterialeinsatz.Datenauswahl
+        Assert.Equal(1, Auswahl.AnzahlDaten)
+        Assert.Equal("Dünger", Auswahl(1).Text)
+        Assert.Equal("kg", Auswahl(1).VE)
+        Assert.Equal(2.5F, Auswahl.Amount(1001))
+    End Sub
+
+    ''' <summary>
+    ''' Stammdaten: einen Eintrag auf eine Gruppe ziehen meldet EditStammdatenVerschieben mit
+    ''' Kategorie, Key und neuer Gruppe; auf einen Eintrag lässt er sich nicht ablegen.
+    ''' </summary>
+    <Fact>
+    Public Sub Stammdaten_ZiehenAufGruppe()
+        Dim Uebergabe As New PelriRio.clsBeTa_CL03_DatenUebergabe With {
+            .DBArt = 1, .Server = DBServer, .Port = CStr(DBPort), .User = DBUser, .Passwort = DBPasswort, .Datenbank = TestDB, .ProdisModus = False}
+        Dim f As PelriRio.BeTaStammdaten = Oeffnen(New PelriRio.BeTaStammdaten)
+        Dim uco As ucoBeTa_DD_DatenEingabe = f.DatenPersonal
+        Dim Gemeldet As New List(Of String)
+        AddHandler uco.EditStammdatenVerschieben, Sub(k As Integer, key As Integer, g As Integer) Gemeldet.Add(k & "/" & key & "/" & g)
+        ' eine Fehlermeldung der Stammdatenverwaltung schließen, damit der Test nicht hängt
+        Dim tim As New Timer With {.Interval = 200}
+        AddHandler tim.Tick, Sub()
+                                 For Each Fenster As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                     If Fenster.Modal Then Fenster.Close()
+                                 Next
+                             End Sub
+
+        uco.tvwDaten.ExpandAll()
+        Dim Eintrag As TreeNode = uco.tvwDaten.Nodes.Find("E1003", True)(0)
+        Dim Ablegen = Sub(strZiel As String)
+                          Dim Ziel As TreeNode = uco.tvwDaten.Nodes.Find(strZiel, True)(0)
+                          Dim pt As Point = uco.tvwDaten.PointToScreen(New Point(Ziel.Bounds.X + 4, Ziel.Bounds.Y + 2))
+                          Dim Methode As MethodInfo = GetType(Control).GetMethod("OnDragDrop", BindingFlags.Instance Or BindingFlags.NonPublic)
+                          Methode.Invoke(uco.tvwDaten, {New DragEventArgs(New DataObject(Eintrag), 0, pt.X, pt.Y, DragDropEffects.Move, DragDropEffects.Move)})
+                      End Sub
+        tim.Start()
+        Ablegen("E1001")
+        Ablegen("G1011")
+        tim.Stop()
+
+        Assert.Equal({"1/1003/1011"}, Gemeldet.ToArray())
+    End Sub
+
+End Class
