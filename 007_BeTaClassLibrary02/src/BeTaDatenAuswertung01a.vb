@@ -331,10 +331,9 @@ Public Class BeTaDatenAuswertung01a
         ' Tätigkeitensuche nach Kategorie - ODER-Verknüpfungen
         For i = 1 To Eingabedaten.AnzahlTaetigkeiten
             If SQLTaetigkeitID <> "" Then
-                ' Tasks are filtered on StdTaetigkeitID, not on TaetigkeitID.
-                SQLTaetigkeitID &= "OR taetigkeiten.StdTaetigkeitID = " & Eingabedaten.Taetigkeiten(i).Key & " "
+                SQLTaetigkeitID &= "OR taetigkeiten.TaetigkeitID = " & Eingabedaten.Taetigkeiten(i).Key & " "
             Else
-                SQLTaetigkeitID = "taetigkeiten.StdTaetigkeitID = " & Eingabedaten.Taetigkeiten(i).Key & " "
+                SQLTaetigkeitID = "taetigkeiten.TaetigkeitID = " & Eingabedaten.Taetigkeiten(i).Key & " "
             End If
         Next
         If SQLTaetigkeitID <> "" Then

@@ -1099,7 +1099,7 @@ STK2_KeineDaten:
                 '// Datums ermitteln
                 Try
                     strBedingung = "Select * from taetigkeiten where KulturID =" & intBedingungKategorie & " And " & _
-                        "Datum > '" & Zusatzfunktionen.MySQLDate(DatumAnfang) & "' And Datum < '" & _
+                        "Datum >= '" & Zusatzfunktionen.MySQLDate(DatumAnfang) & "' And Datum <= '" & _
                     Zusatzfunktionen.MySQLDate(DatumEnde) & "' Order by Datum ASC"
 
 
@@ -1138,8 +1138,8 @@ STK2_KeineDaten:
         End If
     End Sub
     ''' <summary>
-    ''' Returns True as soon as one selected culture has an entry on datTag. Only selected cultures
-    ''' are queried.
+    ''' Returns True as soon as one selected culture has an entry on datTag. With no culture
+    ''' selected, any entry on datTag counts.
     ''' </summary>
     Private Function TaetigkeitsEingabenAmTagVorhanden(ByVal datTag As Date) As Boolean
         '//Wenn am angegebenen Tag beider Kategorien Einträge vorhanden sind
@@ -1180,6 +1180,10 @@ STK2_KeineDaten:
             Next
 
 
+        Else
+            ' Ohne gewählte Kultur zählt jeder Eintrag des Tages (bei einem Abfragefehler bleibt der Tag).
+            strBedingung = "Select * from taetigkeiten where Datum = '" & Zusatzfunktionen.MySQLDate(datTag) & "' "
+            If DB_Connection.SQLSelect(strBedingung, Datenfeld) = False OrElse Datenfeld.Rows.Count > 0 Then TaetigkeitsEingabenAmTagVorhanden = True
         End If
 
     End Function
