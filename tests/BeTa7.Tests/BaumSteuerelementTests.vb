@@ -193,4 +193,62 @@ Public Class BaumSteuerelementTests
         Assert.Equal({"1/1003/1011"}, Gemeldet.ToArray())
     End Sub
 
+    ''' <summary>
+    ''' Stammdaten: das Kontextmenü meldet EditStammdaten; ein neuer Eintrag kommt in die Gruppe des
+    ''' gewählten Eintrags, ohne Wahl nach oben (1000); Löschen meldet den Knoten selbst mit Gruppe.
+    ''' </summary>
+    <Fact>
+    Public Sub Stammdaten_BefehleMeldenKeyUndGruppe()
+        Dim Uebergabe As New PelriRio.clsBeTa_CL03_DatenUebergabe With {
+            .DBArt = 1, .Server = DBServer, .Port = CStr(DBPort), .User = DBUser, .Passwort = DBPasswort, .Datenbank = TestDB, .ProdisModus = False}
+        Dim f As PelriRio.BeTaStammdaten = Oeffnen(New PelriRio.BeTaStammdaten)
+        Dim uco As ucoBeTa_DD_DatenEingabe = f.DatenPersonal
+        Dim Gemeldet As New List(Of String)
+        AddHandler uco.EditStammdaten, Sub(k As Integer, key As Integer, g As Boolean, a As Integer) Gemeldet.Add(k & "/" & key & "/" & g & "/" & a)
+        ' den Bearbeitungsdialog, den die Stammdatenverwaltung darauf öffnet, gleich wieder schließen
+        Dim tim As New Timer With {.Interval = 200}
+        AddHandler tim.Tick, Sub()
+                                 For Each Fenster As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                     If Fenster.Modal Then Fenster.Close()
+                                 Next
+                             End Sub
+        tim.Start()
+        uco.tvwDaten.ExpandAll()
+        uco.tvwDaten.SelectedNode = uco.tvwDaten.Nodes.Find("E1002", True)(0)
+        uco.mnuNeuerEintrag.PerformClick()
+        uco.tvwDaten.SelectedNode = Nothing
+        uco.mnuNeueGruppe.PerformClick()
+        uco.tvwDaten.SelectedNode = uco.tvwDaten.Nodes.Find("G1011", True)(0)
+        uco.mnuLoeschen.PerformClick()
+        tim.Stop()
+
+        Assert.Equal({"1/1011/False/11", "1/1000/True/12", "1/1011/True/3"}, Gemeldet.ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' Standortverteilung: ein Klick auf einen Standort im Baum legt für die Kultur eine Verteilung an
+    ''' (Schlüssel "E" + StandortID), ein Klick auf eine Gruppe nicht.
+    ''' </summary>
+    <Fact>
+    Public Sub Standortverteilung_KlickAufStandortLegtVerteilungAn()
+        Verbindung.SQLCommand("INSERT INTO standorte (StandortID,Standortname,Gliederungspunkt) VALUES (1010,'Freiland',1)")
+        Verbindung.SQLCommand("UPDATE standorte SET UeberID = 1010 WHERE StandortID = 1002")
+        Dim Uebergabe As New PelriRio.clsBeTa_CL03_DatenUebergabe With {
+            .DBArt = 1, .Server = DBServer, .Port = CStr(DBPort), .User = DBUser, .Passwort = DBPasswort, .Datenbank = TestDB, .ProdisModus = False}
+        Assert.True(PelriRio.mdlDBAbfragen.DB_VerbindungsAufbau())
+        Dim f As New PelriRio.frmEditStandortverteilung With {.Key = 1001, .Kulturbeginn = New Date(2026, 3, 1), .Kulturende = New Date(2026, 9, 30)}
+        f.Show()
+        Application.DoEvents()
+
+        Klicken(f.DatenStandorte, "G1010")
+        Klicken(f.DatenStandorte, "E1002")
+        f.Close()
+
+        Dim dt As New DataTable
+        Verbindung.SQLSelect("SELECT StandortID,Beginn FROM kulturstandorte WHERE KulturID = 1001 ORDER BY StandortID", dt)
+        Assert.Equal(2, dt.Rows.Count)
+        Assert.Equal(1002, CInt(dt.Rows(1)("StandortID")))
+        Assert.Equal(New Date(2026, 3, 1), CDate(dt.Rows(1)("Beginn")))
+    End Sub
+
 End Class
