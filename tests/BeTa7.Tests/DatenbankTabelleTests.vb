@@ -147,7 +147,7 @@ Public Class DatenbankTabelleTests
         Dim strTitel As String = ""
         Dim tmr As New Timer With {.Interval = 300}
         AddHandler tmr.Tick, Sub()
-                                 For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                 For Each frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
                                      strTitel = frm.Text
                                      frm.Close()
                                  Next
