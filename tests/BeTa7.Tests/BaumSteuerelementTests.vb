@@ -35,9 +35,7 @@ Public Class BaumSteuerelementTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As Form In Hauptfenster.MdiChildren
-            f.Close()
-        Next
+        ' schließt mit dem Hauptfenster auch die MDI-Kinder
         Hauptfenster.Close()
         Application.DoEvents()
         If BeTaClassLibrary01.mdlVariablen.blnDBVerbindungOK Then BeTaClassLibrary01.mdlDBAbfragen.DB_Schliessen()
@@ -52,6 +50,27 @@ Public Class BaumSteuerelementTests
         Dim Uebergabe As New BeTaClassLibrary01.clsBeTa_CL01_DatenUebergabe With {
             .DBArt = 1, .Server = DBServer, .Port = CStr(DBPort), .User = DBUser, .Passwort = DBPasswort, .Datenbank = TestDB, .ProdisModus = False}
         Return Oeffnen(New BeTaClassLibrary01.BeTaDatenEingabe01)
+    End Function
+
+    ''' <summary>Verbindungsdaten für PelriRio wie frmZentral (clsBeTa_CL03_DatenUebergabe).</summary>
+    Private Sub StammdatenVerbindung()
+        Dim Uebergabe As New PelriRio.clsBeTa_CL03_DatenUebergabe With {
+            .DBArt = 1, .Server = DBServer, .Port = CStr(DBPort), .User = DBUser, .Passwort = DBPasswort, .Datenbank = TestDB, .ProdisModus = False}
+    End Sub
+
+    ''' <summary>
+    ''' Schließt die modalen Fenster (Dialoge, Meldungen), die die Stammdatenverwaltung auf ein
+    ''' Ereignis hin öffnet, damit der Test nicht hängt; läuft bis Stop.
+    ''' </summary>
+    Private Function ModaleFensterSchliessen() As Timer
+        Dim tim As New Timer With {.Interval = 200}
+        AddHandler tim.Tick, Sub()
+                                 For Each Fenster As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                     If Fenster.Modal Then Fenster.Close()
+                                 Next
+                             End Sub
+        tim.Start()
+        Return tim
     End Function
 
     Private Function Oeffnen(Of T As Form)(Fenster As T) As T
@@ -163,20 +182,11 @@ Public Class BaumSteuerelementTests
     ''' </summary>
     <Fact>
     Public Sub Stammdaten_ZiehenAufGruppe()
-        Dim Uebergabe As New PelriRio.clsBeTa_CL03_DatenUebergabe With {
-            .DBArt = 1, .Server = DBServer, .Port = CStr(DBPort), .User = DBUser, .Passwort = DBPasswort, .Datenbank = TestDB, .ProdisModus = False}
+        StammdatenVerbindung()
         Dim f As PelriRio.BeTaStammdaten = Oeffnen(New PelriRio.BeTaStammdaten)
         Dim uco As ucoBeTa_DD_DatenEingabe = f.DatenPersonal
         Dim Gemeldet As New List(Of String)
         AddHandler uco.EditStammdatenVerschieben, Sub(k As Integer, key As Integer, g As Integer) Gemeldet.Add(k & "/" & key & "/" & g)
-        ' eine Fehlermeldung der Stammdatenverwaltung schließen, damit der Test nicht hängt
-        Dim tim As New Timer With {.Interval = 200}
-        AddHandler tim.Tick, Sub()
-                                 For Each Fenster As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                     If Fenster.Modal Then Fenster.Close()
-                                 Next
-                             End Sub
-
         uco.tvwDaten.ExpandAll()
         Dim Eintrag As TreeNode = uco.tvwDaten.Nodes.Find("E1003", True)(0)
         Dim Ablegen = Sub(strZiel As String)
@@ -185,7 +195,8 @@ Public Class BaumSteuerelementTests
                           Dim Methode As MethodInfo = GetType(Control).GetMethod("OnDragDrop", BindingFlags.Instance Or BindingFlags.NonPublic)
                           Methode.Invoke(uco.tvwDaten, {New DragEventArgs(New DataObject(Eintrag), 0, pt.X, pt.Y, DragDropEffects.Move, DragDropEffects.Move)})
                       End Sub
-        tim.Start()
+        ' eine Fehlermeldung der Stammdatenverwaltung wird geschlossen
+        Dim tim As Timer = ModaleFensterSchliessen()
         Ablegen("E1001")
         Ablegen("G1011")
         tim.Stop()
@@ -199,20 +210,13 @@ Public Class BaumSteuerelementTests
     ''' </summary>
     <Fact>
     Public Sub Stammdaten_BefehleMeldenKeyUndGruppe()
-        Dim Uebergabe As New PelriRio.clsBeTa_CL03_DatenUebergabe With {
-            .DBArt = 1, .Server = DBServer, .Port = CStr(DBPort), .User = DBUser, .Passwort = DBPasswort, .Datenbank = TestDB, .ProdisModus = False}
+        StammdatenVerbindung()
         Dim f As PelriRio.BeTaStammdaten = Oeffnen(New PelriRio.BeTaStammdaten)
         Dim uco As ucoBeTa_DD_DatenEingabe = f.DatenPersonal
         Dim Gemeldet As New List(Of String)
         AddHandler uco.EditStammdaten, Sub(k As Integer, key As Integer, g As Boolean, a As Integer) Gemeldet.Add(k & "/" & key & "/" & g & "/" & a)
         ' den Bearbeitungsdialog, den die Stammdatenverwaltung darauf öffnet, gleich wieder schließen
-        Dim tim As New Timer With {.Interval = 200}
-        AddHandler tim.Tick, Sub()
-                                 For Each Fenster As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                     If Fenster.Modal Then Fenster.Close()
-                                 Next
-                             End Sub
-        tim.Start()
+        Dim tim As Timer = ModaleFensterSchliessen()
         uco.tvwDaten.ExpandAll()
         uco.tvwDaten.SelectedNode = uco.tvwDaten.Nodes.Find("E1002", True)(0)
         uco.mnuNeuerEintrag.PerformClick()
@@ -233,8 +237,7 @@ Public Class BaumSteuerelementTests
     Public Sub Standortverteilung_KlickAufStandortLegtVerteilungAn()
         Verbindung.SQLCommand("INSERT INTO standorte (StandortID,Standortname,Gliederungspunkt) VALUES (1010,'Freiland',1)")
         Verbindung.SQLCommand("UPDATE standorte SET UeberID = 1010 WHERE StandortID = 1002")
-        Dim Uebergabe As New PelriRio.clsBeTa_CL03_DatenUebergabe With {
-            .DBArt = 1, .Server = DBServer, .Port = CStr(DBPort), .User = DBUser, .Passwort = DBPasswort, .Datenbank = TestDB, .ProdisModus = False}
+        StammdatenVerbindung()
         Assert.True(PelriRio.mdlDBAbfragen.DB_VerbindungsAufbau())
         Dim f As New PelriRio.frmEditStandortverteilung With {.Key = 1001, .Kulturbeginn = New Date(2026, 3, 1), .Kulturende = New Date(2026, 9, 30)}
         f.Show()
