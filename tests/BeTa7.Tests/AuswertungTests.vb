@@ -1,6 +1,8 @@
 Imports Xunit
 Imports Microsoft.Win32
 Imports BeTa_ClassLibrary02
+Imports Variablen02 = BeTa_ClassLibrary02.mdlVariablen
+Imports Abfragen02 = BeTa_ClassLibrary02.mdlDBAbfragen
 
 ''' <summary>
 ''' Auswertungen (007_BeTaClassLibrary02): das Auswahlfenster wird geöffnet wie im Hauptfenster
@@ -64,7 +66,7 @@ Public Class AuswertungTests
         Next
         Hauptfenster.Close()
         Application.DoEvents()
-        If mdlVariablen.blnDBVerbindungOK Then mdlDBAbfragen.DB_Schliessen()
+        If Variablen02.blnDBVerbindungOK Then Abfragen02.DB_Schliessen()
         Verbindung.DBSchliessen()
         TestBetriebLoeschen(TestDB)
         Registry.CurrentUser.DeleteSubKeyTree(strRegAuswertung, False)
@@ -190,7 +192,7 @@ Public Class AuswertungTests
 
         MitMeldungen(Sub() f.cmdWeiter.PerformClick())
         Assert.Empty(Meldungen)
-        Dim a As BeTaDatenAuswertung01a = mdlVariablen.DatenAuswertung01a
+        Dim a As BeTaDatenAuswertung01a = Variablen02.DatenAuswertung01a
         Assert.Same(Hauptfenster, a.MdiParent)
         Assert.Same(f, a.frmAufrufendeForm)
         Dim t As Tabelle.Tabelle = a.btbAnzeige
@@ -254,7 +256,7 @@ Public Class AuswertungTests
 
         MitMeldungen(Sub() f.cmdWeiter.PerformClick())
         Assert.Empty(Meldungen)
-        Dim a As BeTaDatenAuswertung01a = mdlVariablen.DatenAuswertung01a
+        Dim a As BeTaDatenAuswertung01a = Variablen02.DatenAuswertung01a
         Assert.Equal({"Ernten"}, a.lstTaetigkeiten.Items.Cast(Of String)().ToArray())
         Assert.Equal(2, a.btbAnzeige.AnzahlZeilen)
         Assert.Equal({"Ernten", "Ernten"}, {a.btbAnzeige.ZellenText(1, 4), a.btbAnzeige.ZellenText(2, 4)})
@@ -268,10 +270,10 @@ Public Class AuswertungTests
     Private Function StatistikOeffnen(intZeile As Integer, intSpalte As Integer, Optional Auswahl As Action(Of BeTaDatenAuswertung01) = Nothing) As BeTaDatenAuswertung01b
         Dim f As BeTaDatenAuswertung01 = AuswahlOeffnen(1)
         If Auswahl IsNot Nothing Then Auswahl(f)
-        mdlVariablen.Einstellungen.AuswertungSTKategorieZeile = intZeile
-        mdlVariablen.Einstellungen.AuswertungSTKategorieSpalte = intSpalte
+        Variablen02.Einstellungen.AuswertungSTKategorieZeile = intZeile
+        Variablen02.Einstellungen.AuswertungSTKategorieSpalte = intSpalte
         MitMeldungen(Sub() f.cmdWeiter.PerformClick())
-        Dim b As BeTaDatenAuswertung01b = mdlVariablen.DatenAuswertung01b
+        Dim b As BeTaDatenAuswertung01b = Variablen02.DatenAuswertung01b
         Assert.Same(Hauptfenster, b.MdiParent)
         Assert.Same(f, b.frmAufrufendeForm)
         Return b
