@@ -499,6 +499,12 @@ Public Class Tabelle
         intUebergabe = f
     End Sub
 
+    ' Mono's grid raises CellMouseDown for cells only; a click on a column header arrives here, so it
+    ' is handed on to the same handler there (.NET raises CellMouseDown with RowIndex -1 itself).
+    Private Sub Tabelle_V2_ColumnHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles Me.ColumnHeaderMouseClick
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then Tabelle_V2_CellMouseDown(sender, e)
+    End Sub
+
     Private Sub Tabelle_V2_CellMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles Me.CellMouseDown
         Dim intabX As Integer
         Dim intabY As Integer
