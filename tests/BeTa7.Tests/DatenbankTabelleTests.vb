@@ -166,12 +166,11 @@ Public Class DatenbankTabelleTests
 #Region " Tabelle und Excel (006) "
 
     ''' <summary>
-    ''' Klick auf einen Spaltenkopf: Windows meldet ihn als CellMouseDown mit RowIndex -1, Monos
-    ''' DataGridView meldet CellMouseDown nur für Zellen; darum wird der Handler direkt gerufen.
+    ''' Klick auf einen Spaltenkopf, wie Monos DataGridView ihn meldet: als ColumnHeaderMouseClick.
     ''' </summary>
     Private Shared Sub KopfKlicken(t As Global.Tabelle.Tabelle, intSpalte As Integer, Taste As MouseButtons)
         Dim e As New DataGridViewCellMouseEventArgs(intSpalte, -1, 5, 5, New MouseEventArgs(Taste, 1, 5, 5, 0))
-        GetType(Global.Tabelle.Tabelle).GetMethod("Tabelle_V2_CellMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(t, {t, e})
+        GetType(DataGridView).GetMethod("OnColumnHeaderMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(t, {e})
     End Sub
 
     Private Shared Function Kontextmenue(t As Global.Tabelle.Tabelle, strName As String) As ContextMenuStrip
