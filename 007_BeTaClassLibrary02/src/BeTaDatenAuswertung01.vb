@@ -112,8 +112,6 @@ Public Class BeTaDatenAuswertung01
         DatenTaetigkeiten.TreeviewDatenAnzeigen()
         DatenSammelnMaterial(tblNeueDaten)
         DatenMaterialeinsatz.DatenTabelle = tblNeueDaten
-        DatenSammelnMaterial2(tblNeueDaten)
-        DatenMaterialeinsatz.DatenTabelle2 = tblNeueDaten
         DatenMaterialeinsatz.TreeviewDatenAnzeigen()
 
         ' Ausgeblendete Kategorien werden nicht angeboten (ohne Auswahl gilt "alle Einträge")
