@@ -445,9 +445,15 @@ Public Class ucoBeTa_DD_DatenEingabe
     ''' </summary>
     Public Sub KnotenStatusSpeichern()
         Dim Liste As New List(Of clsTreeStatus)
-        KnotenStatusSammeln(tvwDaten.Nodes, Liste)
         ' Ohne Baum (noch nicht aufgebaut) bleibt der bisherige Status erhalten
         If tvwDaten.Nodes.Count = 0 Then Exit Sub
+        KnotenStatusSammeln(tvwDaten.Nodes, Liste)
+        ' Gruppen, die gerade nicht angezeigt sind (z.B. Kulturen nach Standort gefiltert), behalten ihren Status
+        If KnotenStatus IsNot Nothing Then
+            For Each Status As clsTreeStatus In KnotenStatus
+                If Status IsNot Nothing AndAlso Not Liste.Exists(Function(n) n.Key = Status.Key) Then Liste.Add(Status)
+            Next
+        End If
         KnotenStatus = Liste.ToArray()
     End Sub
 
@@ -505,13 +511,14 @@ Public Class ucoBeTa_DD_DatenEingabe
 
         If blnProdisModus AndAlso intDatenTabellenArt = Datentabellen.Kulturen Then
             ' ProdIS: OCultures (DatenTabelle) sind Gruppen, ICultures (DatenTabelle2) ihre Einträge
+            If Not dt.Columns.Contains("PK") Then Return Liste
             For Each Zeile As DataRow In dt.Rows
                 Dim Daten As KnotenDaten = ZeileLesen(Zeile, "PK")
                 Daten.Gruppe = True
                 Daten.UeberID = 0
                 Liste.Add(Daten)
             Next
-            If dtDatenTabelle2 IsNot Nothing AndAlso dtDatenTabelle2.Columns.Contains("FK_OCultures") Then
+            If dtDatenTabelle2 IsNot Nothing AndAlso dtDatenTabelle2.Columns.Contains("FK_OCultures") AndAlso dtDatenTabelle2.Columns.Contains("PK") Then
                 For Each Zeile As DataRow In dtDatenTabelle2.Rows
                     Dim Daten As KnotenDaten = ZeileLesen(Zeile, "PK")
                     Daten.Gruppe = False
@@ -533,13 +540,14 @@ Public Class ucoBeTa_DD_DatenEingabe
 
     Private Function ZeileLesen(Zeile As DataRow, strKey As String) As KnotenDaten
         Dim Daten As New KnotenDaten
-        Dim dt As DataTable = Zeile.Table
-        Daten.Key = WertInt(Zeile(strKey))
+        Daten.Key = WertInt(Feld(Zeile, strKey))
         Daten.Text = ZeilenText(Zeile)
-        If dt.Columns.Contains("Gliederungspunkt") Then Daten.Gruppe = (WertInt(Zeile("Gliederungspunkt")) = 1)
-        If dt.Columns.Contains("UeberID") Then Daten.UeberID = WertInt(Zeile("UeberID"))
-        If dt.Columns.Contains("Aktuell") AndAlso Not IsDBNull(Zeile("Aktuell")) Then Daten.Aktuell = (WertInt(Zeile("Aktuell")) <> 0)
-        If dt.Columns.Contains("Bemerkungen") Then Daten.Bemerkung = WertText(Zeile("Bemerkungen"))
+        Daten.Gruppe = (WertInt(Feld(Zeile, "Gliederungspunkt")) = 1)
+        Daten.UeberID = WertInt(Feld(Zeile, "UeberID"))
+        ' Ohne Spalte Aktuell oder mit NULL gilt der Eintrag als aktuell
+        Dim Aktuell As Object = Feld(Zeile, "Aktuell")
+        If Aktuell IsNot Nothing AndAlso Not IsDBNull(Aktuell) Then Daten.Aktuell = (WertInt(Aktuell) <> 0)
+        Daten.Bemerkung = WertText(Feld(Zeile, "Bemerkungen"))
         If intDatenTabellenArt = Datentabellen.Material Then Daten.VE = EinheitLesen(Zeile)
         Return Daten
     End Function
@@ -559,37 +567,28 @@ Public Class ucoBeTa_DD_DatenEingabe
 
     ''' <summary>Anzeigetext einer Zeile (Personal: Vorname Name).</summary>
     Private Function ZeilenText(Zeile As DataRow) As String
-        Dim dt As DataTable = Zeile.Table
-        If blnProdisModus Then
-            If dt.Columns.Contains("Name") Then Return WertText(Zeile("Name"))
-            Return WertText(Zeile(0))
-        End If
+        If blnProdisModus Then Return WertText(Feld(Zeile, "Name"))
         Select Case intDatenTabellenArt
             Case Datentabellen.Personal
-                Dim strVorname As String = ""
-                If dt.Columns.Contains("Vorname") Then strVorname = WertText(Zeile("Vorname"))
-                Return (strVorname & " " & WertText(Zeile("Name"))).Trim()
-            Case Datentabellen.Kulturen : Return WertText(Zeile("Kulturname"))
-            Case Datentabellen.Standorte : Return WertText(Zeile("Standortname"))
-            Case Datentabellen.Taetigkeiten : Return WertText(Zeile("Taetigkeiten"))
-            Case Datentabellen.Material : Return WertText(Zeile("MaterialName"))
+                Return (WertText(Feld(Zeile, "Vorname")) & " " & WertText(Feld(Zeile, "Name"))).Trim()
+            Case Datentabellen.Kulturen : Return WertText(Feld(Zeile, "Kulturname"))
+            Case Datentabellen.Standorte : Return WertText(Feld(Zeile, "Standortname"))
+            Case Datentabellen.Taetigkeiten : Return WertText(Feld(Zeile, "Taetigkeiten"))
+            Case Datentabellen.Material : Return WertText(Feld(Zeile, "MaterialName"))
         End Select
         Return ""
     End Function
 
     ''' <summary>Einheit (VE) eines Materials: UnitKuerzel aus DatenTabelle2 über UnitID, sonst aus der Zeile.</summary>
     Private Function EinheitLesen(Zeile As DataRow) As String
-        Dim dt As DataTable = Zeile.Table
-        Dim strUnitSpalte As String = If(blnProdisModus, "FK_Units", "UnitID")
-        If dtDatenTabelle2 IsNot Nothing AndAlso dt.Columns.Contains(strUnitSpalte) AndAlso
+        Dim Unit As Object = Feld(Zeile, "UnitID")
+        If dtDatenTabelle2 IsNot Nothing AndAlso Unit IsNot Nothing AndAlso
            dtDatenTabelle2.Columns.Contains("UnitID") AndAlso dtDatenTabelle2.Columns.Contains("UnitKuerzel") Then
-            Dim intUnit As Integer = WertInt(Zeile(strUnitSpalte))
             For Each Einheit As DataRow In dtDatenTabelle2.Rows
-                If WertInt(Einheit("UnitID")) = intUnit Then Return WertText(Einheit("UnitKuerzel"))
+                If WertInt(Einheit("UnitID")) = WertInt(Unit) Then Return WertText(Einheit("UnitKuerzel"))
             Next
         End If
-        If dt.Columns.Contains("UnitKuerzel") Then Return WertText(Zeile("UnitKuerzel"))
-        Return ""
+        Return WertText(Feld(Zeile, "UnitKuerzel"))
     End Function
 
     ''' <summary>Keys aus DatenTabelle2, deren Beginn/Ende das AnzeigeDatum einschließt.</summary>
@@ -1033,6 +1032,12 @@ Public Class ucoBeTa_DD_DatenEingabe
         Catch ex As Exception
             Return 0
         End Try
+    End Function
+
+    ''' <summary>Wert einer Spalte; Nothing, wenn die Tabelle die Spalte nicht hat.</summary>
+    Private Shared Function Feld(Zeile As DataRow, strSpalte As String) As Object
+        If Not Zeile.Table.Columns.Contains(strSpalte) Then Return Nothing
+        Return Zeile(strSpalte)
     End Function
 
     Private Shared Function WertText(Wert As Object) As String
