@@ -101,10 +101,11 @@ Public Class AuswertungTests
     ''' Meldungsfensters) merkt sich den Text jeder Meldung (MsgBox) und schließt sie.
     ''' </summary>
     Private Sub MitMeldungen(Aktion As Action)
+        Dim Erledigt As New HashSet(Of Form)
         Dim tim As New Timer With {.Interval = 100}
         AddHandler tim.Tick, Sub()
                                  For Each f As Form In Application.OpenForms
-                                     If f.Modal AndAlso f.GetType().Name.Contains("MessageBox") Then
+                                     If f.Modal AndAlso f.GetType().Name.Contains("MessageBox") AndAlso Erledigt.Add(f) Then
                                          Dim fld = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                                          Meldungen.Add(If(fld IsNot Nothing, CStr(fld.GetValue(f)), f.Text))
                                          f.DialogResult = DialogResult.OK
