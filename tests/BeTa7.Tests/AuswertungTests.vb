@@ -149,10 +149,9 @@ Public Class AuswertungTests
 
     ''' <summary>Klickt im Tabellen-Steuerelement auf einen Spaltenkopf und wählt einen Eintrag seines Kontextmenüs.</summary>
     Private Sub KopfMenue(t As Tabelle.Tabelle, intSpalte As Integer, Taste As MouseButtons, strMenue As String, intEintrag As Integer)
-        ' Unter .NET meldet das DataGridView den Mausklick auf einen Spaltenkopf als CellMouseDown mit
-        ' Zeile -1; Monos DataGridView meldet ihn nicht. Der Test reicht ihn so weiter, wie .NET es tut.
-        Dim m = GetType(Tabelle.Tabelle).GetMethod("Tabelle_V2_CellMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        m.Invoke(t, {t, New DataGridViewCellMouseEventArgs(intSpalte - 1, -1, 5, 5, New MouseEventArgs(Taste, 1, 5, 5, 0))})
+        ' ein Klick auf den Spaltenkopf, wie Monos DataGridView ihn meldet
+        GetType(DataGridView).GetMethod("OnColumnHeaderMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(t,
+            {New DataGridViewCellMouseEventArgs(intSpalte - 1, -1, 5, 5, New MouseEventArgs(Taste, 1, 5, 5, 0))})
         Dim cms As ContextMenuStrip = CType(GetType(Tabelle.Tabelle).GetField(strMenue, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(t), ContextMenuStrip)
         cms.Items(intEintrag).PerformClick()
         cms.Close()
