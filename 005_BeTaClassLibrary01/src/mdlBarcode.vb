@@ -59,6 +59,9 @@ Module mdlBarcode
                         DatenSammelnKulturenStandortSpezifisch(dtaTempKulturen, AbsendeForm.DatenauswahlStandorte, datAnzeigeDatum)
                     End If
 
+                ElseIf blnProdisModus Then
+                    ' ProdIS: gebucht wird auf ICultures (Work.FK_ICultures), OCultures sind deren Gruppen
+                    DatenSammelnKulturen2(dtaTempKulturen)
                 Else
                     DatenSammelnKulturen(dtaTempKulturen, datAnzeigeDatum, False)
                 End If
