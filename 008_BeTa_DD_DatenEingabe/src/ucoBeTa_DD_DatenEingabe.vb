@@ -1018,6 +1018,7 @@ Public Class ucoBeTa_DD_DatenEingabe
         panMaterial.Visible = (intAnzeigeArt = 3)
         panMaterial.Height = MaterialHoehe()
         tvwDaten.ContextMenuStrip = If(blnStammdatenModus, cmsStammdaten, Nothing)
+        tvwDaten.AllowDrop = blnStammdatenModus
         tvwDaten.HideSelection = Not blnStammdatenModus
     End Sub
 #End Region
