@@ -530,7 +530,7 @@ Public Class BeTaDatenEingabe01
             End If
 
             If KategorienDaten.AnzeigeMaterial Then
-                clbAnzeige.SetItemChecked(4, False)
+                clbAnzeige.SetItemChecked(4, True)
             Else
                 clbAnzeige.SetItemChecked(4, False)
             End If
@@ -548,7 +548,7 @@ Public Class BeTaDatenEingabe01
             End If
 
             If KategorienDaten.AnzeigeMaterial Then
-                clbAnzeige.SetItemChecked(3, False)
+                clbAnzeige.SetItemChecked(3, True)
             Else
                 clbAnzeige.SetItemChecked(3, False)
             End If
@@ -1725,7 +1725,7 @@ Public Class BeTaDatenEingabe01
     Private Sub KulturenUndStandorteNachDatum()
         Dim dtDaten As New DataTable
 
-        datAnzeigeDatum = mocDatum.SelectionStart
+        datAnzeigeDatum = If(blnTouchscreenModus, Zusatzfunktionen.CDate2(cboDatumTag.Text & "." & cboDatumMonat.Text & "." & cboDatumJahr.Text), mocDatum.SelectionStart)
         DatenSammelnKulturen(dtDaten, datAnzeigeDatum, False)
         DatenKulturen.DatenTabelle = dtDaten
 

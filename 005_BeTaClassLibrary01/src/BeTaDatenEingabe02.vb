@@ -343,6 +343,7 @@ Public Class BeTaDatenEingabe02
         DatenauswahlPersonal.Clear()
         DatenauswahlStandorte.Clear()
         DatenauswahlTaetigkeiten.Clear()
+        DatenauswahlMaterial.Clear()
 
         ZeigeEingegebeneDaten()
 
@@ -425,6 +426,8 @@ Public Class BeTaDatenEingabe02
         Eingabedaten.Kulturen = DatenauswahlKulturen
         Eingabedaten.Standorte = DatenauswahlStandorte
         Eingabedaten.Taetigkeiten = DatenauswahlTaetigkeiten
+        Eingabedaten.Materialien = DatenauswahlMaterial
+        Eingabedaten.Bemerkungen = New clsDatenAuswahl
 
         Eingabedaten.Datum = mocDatum.SelectionRange.Start
         ' Duration is in hours, for example "2" and "30" give 2 + 30 / 60 = 2.5.

@@ -370,9 +370,9 @@ Public Class BetaDatenKorrektur01a
 
         For intLaufindex1 = 1 To Eingabedaten.AnzahlTaetigkeiten
             If strTaetigkeiten <> "" Then
-                strTaetigkeiten = strTaetigkeiten & "OR taetigkeiten.StdTaetigkeitID = " & Eingabedaten.Taetigkeiten(intLaufindex1).Key & " "
+                strTaetigkeiten = strTaetigkeiten & "OR taetigkeiten.TaetigkeitID = " & Eingabedaten.Taetigkeiten(intLaufindex1).Key & " "
             Else
-                strTaetigkeiten = "taetigkeiten.StdTaetigkeitID = " & Eingabedaten.Taetigkeiten(intLaufindex1).Key & " "
+                strTaetigkeiten = "taetigkeiten.TaetigkeitID = " & Eingabedaten.Taetigkeiten(intLaufindex1).Key & " "
             End If
         Next intLaufindex1
         If strTaetigkeiten <> "" Then

@@ -308,10 +308,11 @@ Public Class frmBeTaKontrolleEingabe
     Dim iMax As Integer = Taetigkeiten.GetUpperBound(0)
 
     For i = 1 To iMax
-      ' Each row's amount is divided by the total number of rows in the array. Example: 10 units
-      ' over 4 rows gives 2.5 per row. This has to run exactly once after all rows exist, because
-      ' a second call divides again. With no rows the loop does not run.
-      TaetigkeitenIDs(i).MaterialAmount = TaetigkeitenIDs(i).MaterialAmount / iMax
+      ' Each row's amount is divided by the number of rows of its material (all rows / number of
+      ' materials). Example: 10 units over 4 rows of one material gives 2.5 per row. This has to run
+      ' exactly once after all rows exist, because a second call divides again. With no rows the
+      ' loop does not run.
+      TaetigkeitenIDs(i).MaterialAmount = TaetigkeitenIDs(i).MaterialAmount / iMax * Eingabedaten.AnzahlMaterialien
       ' An amount of 0 is shown as an empty text, and the material label then omits the bracketed
       ' amount.
       If TaetigkeitenIDs(i).MaterialAmount = 0 Then
@@ -1142,11 +1143,11 @@ Public Class frmBeTaKontrolleEingabe
   ''' </summary>
   Private Sub cmdZurueck_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdZurueck.Click
     ' "alle Eingaben löschen" ausführen
-    Eingabedaten.Personen.Delete(0)
-    Eingabedaten.Kulturen.Delete(0)
-    Eingabedaten.Standorte.Delete(0)
-    Eingabedaten.Taetigkeiten.Delete(0)
-    Eingabedaten.Materialien.Delete(0)
+    Eingabedaten.Personen.Delete(1000)
+    Eingabedaten.Kulturen.Delete(1000)
+    Eingabedaten.Standorte.Delete(1000)
+    Eingabedaten.Taetigkeiten.Delete(1000)
+    Eingabedaten.Materialien.Delete(1000)
     Eingabedaten.Bemerkungen.Delete(0)
     Me.Close()
 

@@ -209,7 +209,7 @@ Module mdlBarcode
                 lngAnzahlKulturen = drKulturen.GetUpperBound(0) + 1
                 If lngAnzahlKulturen <> 0 Then
                     'mindestens Eine Kultur wurde gefunden
-                    strKulturname = My.Resources.TexteAllgemein.TaetigkeitenName & ": " & Zusatzfunktionen.AuslesenRows(drKulturen, 0, "MaterialName")
+                    strKulturname = My.Resources.TexteAllgemein.MaterialName & ": " & Zusatzfunktionen.AuslesenRows(drKulturen, 0, "MaterialName")
                     'prüfen ob Kultur ein Unterpunkt hat, wenn ja alle auflisten
                     If Zusatzfunktionen.CBool2(Zusatzfunktionen.AuslesenRows(drKulturen, 0, "Gliederungspunkt")) = 0 Then
                         'kein Gliederungspunkt
@@ -462,7 +462,7 @@ Module mdlBarcode
                                     ' Single quotes are doubled so the ID stays one SQL string
                                     ' literal. The message is set only when the command reports
                                     ' success.
-                                    If DB_Connection.SQLCommand("Delete from Taetigkeiten Where EingabeID Like '" & strLetzteEingabeID.Replace("'", "''") & "'") = True Then
+                                    If DB_Connection.SQLCommand("Delete from taetigkeiten Where EingabeID Like '" & strLetzteEingabeID.Replace("'", "''") & "'") = True Then
                                         AbsendeForm.lblAnzeigeEingaben.Text = My.Resources.TexteAllgemein.BarcodeLetzteEingabeGeloescht
                                     End If
                                 End If
