@@ -42,6 +42,9 @@ Public Class ProdisTests
         ' gespeicherte Einstellungen des Benutzers: ProdIS-Modus, Verbindung zu diesem Rechner
         RegistrySetzen("Einstellungen", "ProdisModus", "True")
         RegistrySetzen("Einstellungen", "Programmstart", "0")
+        ' ohne Kontrollfenster: Speichern schreibt sofort
+        RegistrySetzen("Einstellungen", "KontrollfensterZeigenMaus", "False")
+        RegistrySetzen("Einstellungen", "KontrollfensterZeigenBarcode", "False")
         RegistrySetzen("Datenbank", "intDBArt", "1")
         RegistrySetzen("Datenbank", "strServer", DBServer)
         RegistrySetzen("Datenbank", "strPort", CStr(DBPort))
@@ -59,6 +62,11 @@ Public Class ProdisTests
             Application.DoEvents()
         End If
         BeTa7.Zentralform = Nothing
+        ' die Teile wieder im BeTa7-Modus, wie nach einem Start ohne ProdIS
+        BeTa7.BeTaEinstellungen.ProdisModus = False
+        BeTa7.BCL01_DatenUebergabe.ProdisModus = False
+        BeTa7.BCL02_DatenUebergabe.ProdisModus = False
+        BeTa7.BCL03_DatenUebergabe.ProdisModus = False
         BeTa7.DB_Schliessen()
         If BeTaClassLibrary01.blnDBVerbindungOK Then BeTaClassLibrary01.DB_Schliessen()
         For Each w In Gesichert
@@ -146,7 +154,6 @@ Public Class ProdisTests
         Application.DoEvents()
         Dim f As BeTaDatenEingabe01 = Haupt.MdiChildren.OfType(Of BeTaDatenEingabe01)().Single()
         Assert.False(f.panDBInfo.Visible)
-        BeTaClassLibrary01.Einstellungen.KontrollfensterZeigenMaus = False
 
         ' die ProdIS-Listen; keine Standorte
         Assert.Equal("E1002,E1001", Knoten(f.DatenPersonal))
@@ -196,7 +203,6 @@ Public Class ProdisTests
         Haupt.TätigkeitseingabeMitBarcodeleserToolStripMenuItem.PerformClick()
         Application.DoEvents()
         Dim f As BeTaDatenEingabe02 = Haupt.MdiChildren.OfType(Of BeTaDatenEingabe02)().Single()
-        BeTaClassLibrary01.Einstellungen.KontrollfensterZeigenBarcode = False
         f.mocDatum.SetDate(New Date(2026, 3, 5))
 
         ' Meldungen (fehlende Eingaben) nicht hängen lassen, sondern mitschreiben
