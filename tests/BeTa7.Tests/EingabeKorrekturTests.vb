@@ -1,5 +1,6 @@
 Imports Xunit
 Imports BeTaClassLibrary01
+Imports Variablen01 = BeTaClassLibrary01.mdlVariablen
 
 ''' <summary>
 ''' Tätigkeitseingabe und -korrektur (005_BeTaClassLibrary01): die Fenster werden geöffnet wie im
@@ -42,13 +43,13 @@ Public Class EingabeKorrekturTests
     Public Sub Dispose() Implements IDisposable.Dispose
         timMeldungen.Dispose()
         ' die Spaltenreihenfolge des Tagebuchs wird beim Schließen gespeichert: Grundeinstellung
-        Einstellungen.ReihenfolgeTagebuch = New BrateLor.clsReihenfolgeTagebuch
+        Variablen01.Einstellungen.ReihenfolgeTagebuch = New BrateLor.clsReihenfolgeTagebuch
         For Each f As Form In Hauptfenster.MdiChildren
             f.Close()
         Next
         Hauptfenster.Close()
         Application.DoEvents()
-        If blnDBVerbindungOK Then DB_Schliessen()
+        If Variablen01.blnDBVerbindungOK Then BeTaClassLibrary01.mdlDBAbfragen.DB_Schliessen()
         Verbindung.DBSchliessen()
         TestBetriebLoeschen(TestDB)
     End Sub
@@ -116,8 +117,8 @@ Public Class EingabeKorrekturTests
     Public Sub EingabeMitMaus_SpeichertEineZeileJeKombination()
         Dim f As BeTaDatenEingabe01 = Oeffnen(New BeTaDatenEingabe01 With {.TouchscreenModus = False})
         Assert.False(f.panDBInfo.Visible)
-        Einstellungen.KontrollfensterZeigenMaus = True
-        Einstellungen.KontrollfensterAutoSpeichernMaus = False
+        Variablen01.Einstellungen.KontrollfensterZeigenMaus = True
+        Variablen01.Einstellungen.KontrollfensterAutoSpeichernMaus = False
 
         f.DatenPersonal.Datenauswahl.Add(1001, "Anna Meier")
         f.DatenPersonal.Datenauswahl.Add(1002, "Paul Huber")
@@ -133,12 +134,12 @@ Public Class EingabeKorrekturTests
 
         f.cmdSpeichern.PerformClick()
         Application.DoEvents()
-        Assert.True(KontrolleEingabe.Visible)
+        Assert.True(Variablen01.KontrolleEingabe.Visible)
         Assert.Equal(0, Zeilen("SELECT * FROM taetigkeiten").Rows.Count)
         ' die angezeigte Kategorie Material ist angehakt
         Assert.True(f.clbAnzeige.GetItemChecked(4))
 
-        KontrolleEingabe.cmdSpeichernKo.PerformClick()
+        Variablen01.KontrolleEingabe.cmdSpeichernKo.PerformClick()
         Application.DoEvents()
 
         Dim dt As DataTable = Zeilen("SELECT PersonalID,KulturID,StandortID,TaetigkeitID,MaterialID,MaterialMenge,Bemerkung,Datum,Zeitdauer,EingabeID FROM taetigkeiten ORDER BY PersonalID,MaterialID")
@@ -174,7 +175,7 @@ Public Class EingabeKorrekturTests
             Dim f As BeTaDatenEingabe01 = Oeffnen(New BeTaDatenEingabe01 With {.TouchscreenModus = True})
             Assert.True(f.panDatumTouch.Visible)
             Assert.False(f.mocDatum.Visible)
-            Einstellungen.KontrollfensterZeigenMaus = False
+            Variablen01.Einstellungen.KontrollfensterZeigenMaus = False
 
             f.cboDatumMonat.SelectedIndex = 2
             f.cboDatumJahr.SelectedIndex = 25
@@ -210,17 +211,17 @@ Public Class EingabeKorrekturTests
     <Fact>
     Public Sub Kontrollfenster_SpeichertNachAblaufDerZeitSelbst()
         Dim f As BeTaDatenEingabe01 = Oeffnen(New BeTaDatenEingabe01)
-        Einstellungen.KontrollfensterZeigenMaus = True
-        Einstellungen.KontrollfensterAutoSpeichernMaus = True
-        Einstellungen.KontrollfensterAutoZeitMaus = 1
+        Variablen01.Einstellungen.KontrollfensterZeigenMaus = True
+        Variablen01.Einstellungen.KontrollfensterAutoSpeichernMaus = True
+        Variablen01.Einstellungen.KontrollfensterAutoZeitMaus = 1
         f.DatenPersonal.Datenauswahl.Add(1001, "Anna Meier")
         f.DatenKulturen.Datenauswahl.Add(1001, "Tomaten")
         f.DatenTaetigkeiten.Datenauswahl.Add(1001, "Gießen")
         f.cboZeitdauerStunden.SelectedIndex = 1
 
         f.cmdSpeichern.PerformClick()
-        Assert.True(KontrolleEingabe.Visible)
-        Warten(Function() KontrolleEingabe.IsDisposed OrElse Not KontrolleEingabe.Visible, 5)
+        Assert.True(Variablen01.KontrolleEingabe.Visible)
+        Warten(Function() Variablen01.KontrolleEingabe.IsDisposed OrElse Not Variablen01.KontrolleEingabe.Visible, 5)
 
         Assert.Equal(1, Zeilen("SELECT * FROM taetigkeiten WHERE PersonalID = 1001 AND Zeitdauer = 1").Rows.Count)
     End Sub
@@ -232,22 +233,22 @@ Public Class EingabeKorrekturTests
     <Fact>
     Public Sub Kontrollfenster_ZurueckSchreibtNichts()
         Dim f As BeTaDatenEingabe01 = Oeffnen(New BeTaDatenEingabe01)
-        Einstellungen.KontrollfensterZeigenMaus = True
-        Einstellungen.KontrollfensterAutoSpeichernMaus = False
+        Variablen01.Einstellungen.KontrollfensterZeigenMaus = True
+        Variablen01.Einstellungen.KontrollfensterAutoSpeichernMaus = False
         f.DatenPersonal.Datenauswahl.Add(1001, "Anna Meier")
         f.DatenKulturen.Datenauswahl.Add(1001, "Tomaten")
         f.DatenTaetigkeiten.Datenauswahl.Add(1001, "Gießen")
         f.cboZeitdauerStunden.SelectedIndex = 1
 
         f.cmdSpeichern.PerformClick()
-        KontrolleEingabe.cmdZurueck.PerformClick()
+        Variablen01.KontrolleEingabe.cmdZurueck.PerformClick()
         Application.DoEvents()
         Assert.Equal(0, Zeilen("SELECT * FROM taetigkeiten").Rows.Count)
         Assert.Equal(0, f.DatenStandorte.Datenauswahl.AnzahlDaten)
 
         f.DatenStandorte.Datenauswahl.Add(1001, "Haus 1")
         f.cmdSpeichern.PerformClick()
-        KontrolleEingabe.cmdSpeichernKo.PerformClick()
+        Variablen01.KontrolleEingabe.cmdSpeichernKo.PerformClick()
         Application.DoEvents()
         Dim dt As DataTable = Zeilen("SELECT StandortID,MaterialID FROM taetigkeiten")
         Assert.Equal(1, dt.Rows.Count)
@@ -275,7 +276,7 @@ Public Class EingabeKorrekturTests
         ' das aktivierte Fenster setzt den Fokus ins Scannerfeld und meldet den Scanner bereit
         Aktivieren(f)
         Assert.Equal("BeTa wartet auf eine Scannereingabe!", f.lblStatusBarcodeLeser.Text)
-        Einstellungen.KontrollfensterZeigenBarcode = False
+        Variablen01.Einstellungen.KontrollfensterZeigenBarcode = False
 
         For Each strCode As String In {"200001", "100001", "300001", "400001", "500001"}
             Scannen(f, strCode)
@@ -339,13 +340,13 @@ Public Class EingabeKorrekturTests
                               "(1001,1001,1001,1001,1000,'2026-03-02',1.5,'a'),(1002,1001,1001,1002,1000,'2026-03-03',2,'b'),(1001,1002,1001,1001,1000,'2026-03-04',3,'c'),(1001,1001,1001,1001,1000,'2026-04-20',4,'d')")
         Dim f As BeTaDatenKorrektur01 = Oeffnen(New BeTaDatenKorrektur01 With {.Modus = 0})
         ' Spalten in der Grundreihenfolge (Name, Kultur, Standort, Tätigkeit, Material, Datum, Bemerkung, Zeitdauer)
-        Einstellungen.ReihenfolgeTagebuch = New BrateLor.clsReihenfolgeTagebuch
+        Variablen01.Einstellungen.ReihenfolgeTagebuch = New BrateLor.clsReihenfolgeTagebuch
         f.txtZRAnfang.Text = Format(New Date(2026, 3, 1), "Short Date")
         f.txtZREnde.Text = Format(New Date(2026, 3, 31), "Short Date")
         If Taetigkeit <> 0 Then f.DatenTaetigkeiten.Datenauswahl.Add(Taetigkeit, "")
         f.cmdWeiter.PerformClick()
         Application.DoEvents()
-        Return DatenKorrektur01a
+        Return Variablen01.DatenKorrektur01a
     End Function
 
     ''' <summary>Job 5: Zeitraum und Tätigkeit wählen; die Liste zeigt genau die passenden Einträge.</summary>
@@ -396,7 +397,7 @@ Public Class EingabeKorrekturTests
         ' Spalte Material (Stelle 5) ausblenden
         CType(Feld("cmsSichtbar").GetValue(t), ContextMenuStrip).Items(6).PerformClick()
         Assert.Equal(7, t.AnzahlSpalten)
-        Assert.False(Einstellungen.ReihenfolgeTagebuch.SichtbarNachStelle(5))
+        Assert.False(Variablen01.Einstellungen.ReihenfolgeTagebuch.SichtbarNachStelle(5))
     End Sub
 
     ''' <summary>
@@ -407,11 +408,11 @@ Public Class EingabeKorrekturTests
     Private Sub ZelleAendern(t As Global.Tabelle.Tabelle, intSpalte As Integer, Eingabe As Action(Of frmBeTaEinzelKorrektur))
         Dim tim As New Timer With {.Interval = 100}
         AddHandler tim.Tick, Sub()
-                                 If EinzelKorrektur IsNot Nothing AndAlso EinzelKorrektur.Visible Then
+                                 If Variablen01.EinzelKorrektur IsNot Nothing AndAlso Variablen01.EinzelKorrektur.Visible Then
                                      tim.Stop()
-                                     Aktivieren(EinzelKorrektur)
-                                     Eingabe(EinzelKorrektur)
-                                     EinzelKorrektur.cmdOK.PerformClick()
+                                     Aktivieren(Variablen01.EinzelKorrektur)
+                                     Eingabe(Variablen01.EinzelKorrektur)
+                                     Variablen01.EinzelKorrektur.cmdOK.PerformClick()
                                  End If
                              End Sub
         tim.Start()
