@@ -58,16 +58,18 @@ Public Class StammdatenTests
         Uebergabe.Datenbank = TestDB
         Uebergabe.ProdisModus = False
         Stammdaten = New BeTaStammdaten
-        With Stammdaten
-            .MdiParent = Hauptfenster
-            .Name = "Stammdaten"
-            .Visible = True
-            .Top = 0
-            .Left = 0
-            .Height = 700
-            .Width = 1150
-        End With
-        Application.DoEvents()
+        Bedienen(Sub()
+                     With Stammdaten
+                         .MdiParent = Hauptfenster
+                         .Name = "Stammdaten"
+                         .Visible = True
+                         .Top = 0
+                         .Left = 0
+                         .Height = 700
+                         .Width = 1150
+                     End With
+                     Application.DoEvents()
+                 End Sub)
     End Sub
 
     Private Function Baum(Kategorie As Integer) As ucoBeTa_DD_DatenEingabe
@@ -96,6 +98,7 @@ Public Class StammdatenTests
     ''' </summary>
     Private Sub Bedienen(aktion As Action, Optional bediener As Action(Of Form) = Nothing, Optional antwort As DialogResult = DialogResult.OK)
         Dim erledigt As New HashSet(Of Form)
+        Dim Fehler As Exception = Nothing
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
@@ -105,7 +108,16 @@ Public Class StammdatenTests
                                        Meldungen.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                                        f.DialogResult = antwort
                                    ElseIf bediener IsNot Nothing Then
-                                       bediener(f)
+                                       ' als eigene Nachricht, damit der Timer weiterläuft, während bediener in einer modalen Schleife steht
+                                       Dim Fenster As Form = f
+                                       f.BeginInvoke(New Action(Sub()
+                                                                    Try
+                                                                        bediener(Fenster)
+                                                                    Catch ex As Exception
+                                                                        If Fehler Is Nothing Then Fehler = ex
+                                                                        Fenster.Close()
+                                                                    End Try
+                                                                End Sub))
                                    End If
                                Next
                            End Sub
@@ -116,14 +128,20 @@ Public Class StammdatenTests
             t.Stop()
             t.Dispose()
         End Try
+        If Fehler IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(Fehler).Throw()
     End Sub
 
-    ''' <summary>Wählt im Baum einen Knoten (oder keinen) und klickt einen Befehl des Kontextmenüs, während bediener den Dialog ausfüllt.</summary>
-    Private Sub Befehl(Kategorie As Integer, strKnoten As String, Menue As Func(Of ucoBeTa_DD_DatenEingabe, ToolStripMenuItem), bediener As Action(Of frmEditStammdaten))
+    ''' <summary>
+    ''' Wählt im Baum einen Knoten (oder keinen) und klickt einen Befehl des Kontextmenüs, während
+    ''' bediener den Dialog ausfüllt; ein Unterdialog (Standortverteilung, Verpackungseinheiten) geht an unterdialog.
+    ''' </summary>
+    Private Sub Befehl(Kategorie As Integer, strKnoten As String, Menue As Func(Of ucoBeTa_DD_DatenEingabe, ToolStripMenuItem), bediener As Action(Of frmEditStammdaten), Optional unterdialog As Action(Of Form) = Nothing)
         Dim uco As ucoBeTa_DD_DatenEingabe = Baum(Kategorie)
         uco.tvwDaten.SelectedNode = If(strKnoten = "", Nothing, Knoten(uco, strKnoten))
         If strKnoten <> "" Then Assert.NotNull(uco.tvwDaten.SelectedNode)
-        Bedienen(Sub() Menue(uco).PerformClick(), Sub(f) bediener(CType(f, frmEditStammdaten)))
+        Bedienen(Sub() Menue(uco).PerformClick(), Sub(f)
+                                                      If TypeOf f Is frmEditStammdaten Then bediener(CType(f, frmEditStammdaten)) Else unterdialog(f)
+                                                  End Sub)
         Application.DoEvents()
     End Sub
 
@@ -150,6 +168,31 @@ Public Class StammdatenTests
             Typ = Typ.BaseType
         Loop
         Methode.Invoke(ctl, {e})
+    End Sub
+
+    ''' <summary>Wartet, bis Bedingung erfüllt ist (höchstens Sekunden), und lässt die Oberfläche laufen.</summary>
+    Private Sub Warten(Bedingung As Func(Of Boolean), Optional Sekunden As Integer = 15)
+        Dim Ende As Date = Now.AddSeconds(Sekunden)
+        Do Until Bedingung() OrElse Now > Ende
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
+    ''' <summary>Das Feld strSpalte in der Zeile einer Liste (frmEditStandortverteilung, frmEditVE), in der ein Feld strText zeigt ("" = die Zeile).</summary>
+    Private Function Zelle(Liste As Panel, strText As String, strSpalte As String) As Control
+        For Each Zeile As Control In Liste.Controls
+            If Zeile.Controls.Cast(Of Control).Any(Function(c) c.Text = strText) Then
+                Return If(strSpalte = "", Zeile, Zeile.Controls(strSpalte))
+            End If
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>Klick der linken Maustaste auf einen Knoten des Baums.</summary>
+    Private Sub KnotenKlicken(uco As ucoBeTa_DD_DatenEingabe, strKnoten As String)
+        Dim k As TreeNode = Knoten(uco, strKnoten)
+        Ausloesen(uco.tvwDaten, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(k, MouseButtons.Left, 1, k.Bounds.X + k.Bounds.Width \ 2, k.Bounds.Y + k.Bounds.Height \ 2))
     End Sub
 
     Private Sub Klicken(ctl As Control)
@@ -256,6 +299,219 @@ Public Class StammdatenTests
             Assert.NotNull(Knoten(Baum(k), "E1003"))
         Next
         Assert.Empty(Meldungen)
+    End Sub
+
+#End Region
+
+#Region "Regeln beim Speichern"
+
+    ''' <summary>
+    ''' Ein leerer Name wird abgelehnt (Meldung, nichts gespeichert), ein schon vergebener Barcode wird
+    ''' durch den nächsten freien ersetzt, und OK bei einer Person lässt die Standortverteilung der Kultur
+    ''' mit derselben Nummer unberührt.
+    ''' </summary>
+    <Fact>
+    Public Sub Leerer_Name_abgelehnt_Barcode_eindeutig_Kulturzeitraum_nur_bei_Kulturen()
+        Verbindung.SQLCommand("INSERT INTO personal (PersonalID,Name,Barcode) VALUES (1001,'Meier',200005)")
+        Verbindung.SQLCommand("INSERT INTO kulturen (KulturID,Kulturname,Kulturbeginn,Kulturende) VALUES (1001,'Tomaten','2020-01-01','2030-12-31')")
+        Verbindung.SQLCommand("INSERT INTO kulturstandorte (KulturID,StandortID,Beginn,Ende) VALUES (1001,1000,'2020-01-01','2030-12-31')")
+        Oeffnen()
+        Befehl(1, "", Function(u) u.mnuNeuerEintrag, Sub(f)
+                                                           Assert.Equal("200000", f.txtPersonalBarcode.Text)
+                                                           f.cmdOK.PerformClick()
+                                                           Assert.Equal(1L, CLng(Wert("SELECT COUNT(*) FROM personal WHERE PersonalID > 1000")))
+                                                           Assert.True(f.Visible)
+                                                           Eintippen(f.txtPersonalName, "Huber")
+                                                           Eintippen(f.txtPersonalBarcode, "200005")
+                                                           f.cmdOK.PerformClick()
+                                                       End Sub)
+        Assert.Equal({PelriRio.My.Resources.TexteAllgemein.strFehlendeEingaben}, Meldungen)
+        Assert.Equal(200006, CInt(Wert("SELECT Barcode FROM personal WHERE Name = 'Huber'")))
+
+        Befehl(1, "E1001", Function(u) u.mnuBearbeiten, Sub(f) f.cmdOK.PerformClick())
+        Assert.Equal({New Date(2020, 1, 1), New Date(2030, 12, 31)}, {CDate(Wert("SELECT Beginn FROM kulturstandorte")), CDate(Wert("SELECT Ende FROM kulturstandorte"))})
+    End Sub
+
+#End Region
+
+#Region "Verschieben, Anzeige"
+
+    ''' <summary>Ein Eintrag wird im Baum auf eine Gruppe gezogen (in jeder der fünf Kategorien).</summary>
+    <Fact>
+    Public Sub Eintrag_in_Gruppe_ziehen()
+        For k As Integer = 1 To 5
+            Verbindung.SQLCommand("INSERT INTO " & Tabelle(k) & " (" & Schluessel(k) & "," & NamensSpalte(k) & ",UeberID,Gliederungspunkt) VALUES (1001,'Gruppe',1000,1),(1002,'Eintrag',1000,0)")
+        Next
+        Oeffnen()
+        For k As Integer = 1 To 5
+            Dim uco As ucoBeTa_DD_DatenEingabe = Baum(k)
+            uco.Visible = True
+            Application.DoEvents()
+            Dim Ziel As TreeNode = Knoten(uco, "G1001")
+            Dim pt As Point = uco.tvwDaten.PointToScreen(New Point(Ziel.Bounds.X + 5, Ziel.Bounds.Y + Ziel.Bounds.Height \ 2))
+            Bedienen(Sub() Ausloesen(uco.tvwDaten, "OnDragDrop", New DragEventArgs(New DataObject(Knoten(uco, "E1002")), 0, pt.X, pt.Y, DragDropEffects.Move, DragDropEffects.Move)))
+            Assert.Equal(1001, CInt(Wert("SELECT UeberID FROM " & Tabelle(k) & " WHERE " & Schluessel(k) & " = 1002")))
+            Assert.Same(Knoten(uco, "G1001"), Knoten(uco, "E1002").Parent)
+        Next
+        Assert.Empty(Meldungen)
+    End Sub
+
+    ''' <summary>Eine Kategorie wird in der Anzeigeauswahl aus- und wieder eingeblendet; die Wahl gilt auch beim nächsten Öffnen.</summary>
+    <Fact>
+    Public Sub Kategorie_aus_und_einblenden()
+        Oeffnen()
+        Assert.True(Stammdaten.DatenKulturen.Visible)
+        Stammdaten.clbAnzeige.SetItemChecked(1, False)
+        Stammdaten.clbAnzeige.SetSelected(1, True)
+        Application.DoEvents()
+        Assert.Equal(1, CInt(Wert("SELECT AnzeigeKulturen FROM beta7")))
+        Assert.False(Stammdaten.DatenKulturen.Visible)
+
+        Stammdaten.Close()
+        Oeffnen()
+        Assert.False(Stammdaten.clbAnzeige.GetItemChecked(1))
+        Assert.False(Stammdaten.DatenKulturen.Aktiv)
+        Stammdaten.clbAnzeige.SetItemChecked(1, True)
+        Stammdaten.clbAnzeige.SetSelected(1, True)
+        Application.DoEvents()
+        Assert.Equal(0, CInt(Wert("SELECT AnzeigeKulturen FROM beta7")))
+        Assert.True(Stammdaten.DatenKulturen.Visible)
+    End Sub
+
+#End Region
+
+#Region "Standortverteilung, Verpackungseinheiten"
+
+    ''' <summary>
+    ''' Standortverteilung einer Kultur (aus ihrem Bearbeiten-Dialog): ein vorhandener Eintrag wird auf
+    ''' den Kulturzeitraum begrenzt, ein Standort wird per Klick zugeordnet, Fläche (mit Nachkommastelle)
+    ''' und Beginn werden geändert, ein Eintrag wird gelöscht.
+    ''' </summary>
+    <Fact>
+    Public Sub Standortverteilung_zuordnen_aendern_loeschen()
+        Verbindung.SQLCommand("INSERT INTO kulturen (KulturID,Kulturname,Kulturbeginn,Kulturende) VALUES (1001,'Tomaten','2026-01-01','2026-12-31')")
+        Verbindung.SQLCommand("INSERT INTO standorte (StandortID,Standortname) VALUES (1001,'Haus 1'),(1002,'Haus 2')")
+        Verbindung.SQLCommand("INSERT INTO kulturstandorte (KulturID,StandortID,Flaeche,Beginn,Ende) VALUES (1001,1002,40,'2025-06-01','2027-03-01')")
+        Oeffnen()
+        Dim Begrenzt As DataRow = Nothing
+        Befehl(2, "E1001", Function(u) u.mnuBearbeiten,
+               Sub(f)
+                   f.cmdStandortverteilung.PerformClick()
+                   f.cmdAbbrechen.PerformClick()
+               End Sub,
+               Sub(d)
+                   Dim sv As frmEditStandortverteilung = CType(d, frmEditStandortverteilung)
+                   Begrenzt = Zeilen("SELECT * FROM kulturstandorte WHERE StandortID = 1002").Rows(0)
+                   KnotenKlicken(sv.DatenStandorte, "E1001")
+                   Klicken(Zelle(sv.panScrollAnzeige, "Haus 1", "lblFlaeche"))
+                   sv.txtEdit.Text = CStr(12.5)
+                   Ausloesen(sv.txtEdit, "OnLostFocus", EventArgs.Empty)
+                   Klicken(Zelle(sv.panScrollAnzeige, "Haus 1", "lblBeginn"))
+                   sv.dtpEdit.Value = New Date(2026, 4, 1)
+                   Ausloesen(sv.dtpEdit, "OnLostFocus", EventArgs.Empty)
+                   Klicken(Zelle(sv.panScrollAnzeige, "Haus 2", ""))
+                   sv.cmdEintragLoeschen.PerformClick()
+                   sv.cmdSchliessen.PerformClick()
+               End Sub)
+        Assert.Equal({New Date(2026, 1, 1), New Date(2026, 12, 31)}, {CDate(Begrenzt("Beginn")), CDate(Begrenzt("Ende"))})
+        Dim dt As DataTable = Zeilen("SELECT * FROM kulturstandorte")
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal({1001, 1001}, {CInt(dt.Rows(0)("KulturID")), CInt(dt.Rows(0)("StandortID"))})
+        Assert.Equal(12.5, CDbl(dt.Rows(0)("Flaeche")))
+        Assert.Equal({New Date(2026, 4, 1), New Date(2026, 12, 31)}, {CDate(dt.Rows(0)("Beginn")), CDate(dt.Rows(0)("Ende"))})
+        Assert.Equal({PelriRio.My.Resources.TexteAllgemein.strLoeschenStandortverteilung}, Meldungen)
+    End Sub
+
+    ''' <summary>
+    ''' Verpackungseinheiten (aus dem Bearbeiten-Dialog eines Materials): Liste, neue Einheit, Name und
+    ''' Kürzel ändern, Einheit löschen (ihr Material geht auf Einheit 1000); Einheit 1000 bleibt.
+    ''' </summary>
+    <Fact>
+    Public Sub Verpackungseinheiten_neu_aendern_loeschen()
+        Verbindung.SQLCommand("INSERT INTO material (MaterialID,MaterialName,UnitID) VALUES (1001,'Dünger',1001)")
+        Oeffnen()
+        Dim VEListe As New List(Of String)
+        Befehl(5, "E1001", Function(u) u.mnuBearbeiten,
+               Sub(f)
+                   f.cmdMaterialVEVerwalten.PerformClick()
+                   For Each Eintrag As Object In f.cboMaterialVE.Items
+                       VEListe.Add(Eintrag.ToString())
+                   Next
+                   f.cmdAbbrechen.PerformClick()
+               End Sub,
+               Sub(d)
+                   Dim ve As frmEditVE = CType(d, frmEditVE)
+                   Assert.NotNull(Zelle(ve.panScrollAnzeige, "Kilogramm", ""))
+                   Assert.NotNull(Zelle(ve.panScrollAnzeige, "-", ""))
+                   ve.cmdNeu.PerformClick()
+                   Klicken(Zelle(ve.panScrollAnzeige, ve.cmdNeu.Text, "lblUnitName"))
+                   ve.txtEdit.Text = "Sack"
+                   Ausloesen(ve.txtEdit, "OnLostFocus", EventArgs.Empty)
+                   Klicken(Zelle(ve.panScrollAnzeige, "Sack", "lblUnitKuerzel"))
+                   ve.txtEdit.Text = "sk"
+                   Ausloesen(ve.txtEdit, "OnLostFocus", EventArgs.Empty)
+                   Klicken(Zelle(ve.panScrollAnzeige, "Kilogramm", ""))
+                   ve.cmdEintragLoeschen.PerformClick()
+                   Klicken(Zelle(ve.panScrollAnzeige, "-", ""))
+                   ve.cmdEintragLoeschen.PerformClick()
+                   ve.cmdSchliessen.PerformClick()
+               End Sub)
+        Dim dt As DataTable = Zeilen("SELECT * FROM units ORDER BY UnitID")
+        Assert.Equal({1000, 1002}, dt.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("UnitID"))).ToArray())
+        Assert.Equal({"Sack", "sk"}, {dt.Rows(1)("UnitName").ToString(), dt.Rows(1)("UnitKuerzel").ToString()})
+        Assert.Equal(1000, CInt(Wert("SELECT UnitID FROM material WHERE MaterialID = 1001")))
+        Assert.Equal({PelriRio.My.Resources.TexteAllgemein.strLoeschenVE}, Meldungen)
+        Assert.Equal({"-", "Sack"}, VEListe)
+    End Sub
+
+#End Region
+
+#Region "RFID-Modus"
+
+    ''' <summary>
+    ''' Im RFID-Modus ist das Fenster abgedeckt, bis ein Admin-Chip gelesen wird; bei einem anderen Chip
+    ''' fragt es nach Admin und Passwort: das richtige gibt es frei, ein falsches schließt es.
+    ''' </summary>
+    <Fact>
+    Public Sub RFID_Admin_Chip_oder_Passwort()
+        Verbindung.SQLCommand("UPDATE system SET intRFIDModus = 1")
+        Verbindung.SQLCommand("INSERT INTO personal (PersonalID,Name,Vorname,BeTaStatus,Passwort,ID) VALUES (1001,'Admin','Anna',1,'geheim','2024051712345678AAAAAA'),(1002,'Huber','Paul',0,'','2024051787654321BBBBBB')")
+        Dim strTag As String = IO.Path.GetTempFileName()
+        IO.File.WriteAllBytes(strTag, {&H12, &H34, &H56, &H78})
+        Environment.SetEnvironmentVariable("BETA7_RFID_TAG", strTag)
+        Try
+            Assert.True(New BrateLor.clsRFID_GIS().RFID_Schreiben("2024051712345678"))
+            Oeffnen()
+            Dim Abdeckung As Panel = Privat(Of Panel)(Stammdaten, "panAbdeckung")
+            Assert.True(Abdeckung.Visible)
+            Warten(Function() Not Abdeckung.Visible)
+            Assert.False(Abdeckung.Visible)
+            Stammdaten.Close()
+
+            Assert.True(New BrateLor.clsRFID_GIS().RFID_Schreiben("2024051787654321"))
+            For Each strPasswort As String In {"geheim", "falsch"}
+                Oeffnen()
+                Abdeckung = Privat(Of Panel)(Stammdaten, "panAbdeckung")
+                Dim cboAdmins As ComboBox = Privat(Of ComboBox)(Stammdaten, "_cboAdmins")
+                Warten(Function() cboAdmins.Items.Count > 0)
+                Assert.Equal(2, cboAdmins.Items.Count)
+                Assert.True(Abdeckung.Visible)
+                cboAdmins.SelectedIndex = 1
+                Privat(Of TextBox)(Stammdaten, "txtAdminPasswort").Text = strPasswort
+                Privat(Of Button)(Stammdaten, "_butAdminLogIn").PerformClick()
+                Application.DoEvents()
+                If strPasswort = "geheim" Then
+                    Assert.False(Abdeckung.Visible)
+                    Assert.False(Stammdaten.IsDisposed)
+                    Stammdaten.Close()
+                Else
+                    Assert.True(Stammdaten.IsDisposed)
+                End If
+            Next
+        Finally
+            Environment.SetEnvironmentVariable("BETA7_RFID_TAG", Nothing)
+            IO.File.Delete(strTag)
+        End Try
     End Sub
 
 #End Region
