@@ -51,7 +51,7 @@ Partial Public Class frmEinstellungen
             lblUeberschriftDatenbankanbindung.Text = Zusatzfunktionen.Ersetze(lblUeberschriftDatenbankanbindung.Text, "BeTa7", "ProdIS-Plant")
             rbuDBSMySQL.Checked = True
             rbuDBSMySQL.Enabled = False
-            blnHinweisDBNeuLaden = True
+            If chkProdis.Focused Then blnHinweisDBNeuLaden = True
             txtMySQLServerAdresse.Text = "203.0.113.215"
             txtMySQLPort.Text = ""
             txtMySQLDatenbank.Text = "prodis_0_0057"
@@ -61,7 +61,7 @@ Partial Public Class frmEinstellungen
             lblUeberschriftDatenbankanbindung.Text = Zusatzfunktionen.Ersetze(lblUeberschriftDatenbankanbindung.Text, "ProdIS-Plant", "BeTa7")
             rbuDBSMySQL.Enabled = True
             rbuDBSMySQL.Checked = True
-            blnHinweisDBNeuLaden = True
+            If chkProdis.Focused Then blnHinweisDBNeuLaden = True
             txtMySQLServerAdresse.Text = "203.0.113.100"
             txtMySQLPort.Text = ""
             txtMySQLDatenbank.Text = "beta7"

@@ -62,8 +62,8 @@ Public Class frmStart
         timStart.Enabled = True
     End Sub
 
-    '*** Bei Mausklick in Start-Ansicht Mainform starten
-    Private Sub frmStart_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseClick
+    '*** Bei Mausklick in Start-Ansicht Mainform starten (das Startbild füllt die ganze Form)
+    Private Sub frmStart_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseClick, picCover.MouseClick
         StarteZentralform()
     End Sub
     Private Sub Label1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
