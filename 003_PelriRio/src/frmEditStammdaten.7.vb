@@ -62,6 +62,9 @@ Partial Public Class frmEditStammdaten
                 If blnAnzeigeAktualisieren Then RaiseEvent AnzeigeAktualisieren(intKategorie)
                 intAenderungsArt = 2
                 blnGruppe = False
+            Else
+                ' Ohne gespeicherte Kultur ist intKey noch die Gruppe, die Verteilung hinge sonst an ihr
+                Exit Sub
             End If
         End If
 

@@ -42,7 +42,7 @@ Public Class StammdatenTests
         Next
         Hauptfenster.Close()
         Application.DoEvents()
-        If mdlVariablen.blnDBVerbindungOK Then mdlDBAbfragen.DB_Schliessen()
+        If PelriRio.mdlVariablen.blnDBVerbindungOK Then PelriRio.mdlDBAbfragen.DB_Schliessen()
         Verbindung.DBSchliessen()
         TestBetriebLoeschen(TestDB)
     End Sub
@@ -330,6 +330,18 @@ Public Class StammdatenTests
 
         Befehl(1, "E1001", Function(u) u.mnuBearbeiten, Sub(f) f.cmdOK.PerformClick())
         Assert.Equal({New Date(2020, 1, 1), New Date(2030, 12, 31)}, {CDate(Wert("SELECT Beginn FROM kulturstandorte")), CDate(Wert("SELECT Ende FROM kulturstandorte"))})
+
+        ' neue Kultur ohne Namen: die Standortverteilung öffnet sich erst nach dem Speichern
+        Dim blnVerteilung As Boolean = False
+        Befehl(2, "", Function(u) u.mnuNeuerEintrag, Sub(f)
+                                                           f.cmdStandortverteilung.PerformClick()
+                                                           f.cmdAbbrechen.PerformClick()
+                                                       End Sub, Sub(d)
+                                                                    blnVerteilung = True
+                                                                    d.Close()
+                                                                End Sub)
+        Assert.False(blnVerteilung)
+        Assert.Equal(2, Meldungen.Count)
     End Sub
 
 #End Region
