@@ -547,7 +547,7 @@ Public Class frmBeTaKontrolleEingabe
             TaetigkeitenIDs(lngZaehler).Datum = Eingabedaten.Datum
 
             'Auswahl Standort - auto Kultur, wird die Zeit zunächst gleich aufgeteilt
-            TaetigkeitenIDs(lngZaehler).Zeit = Eingabedaten.Zeitdauer / (Eingabedaten.AnzahlStandorte * DatenAuswahlKulturAutoKultur.AnzahlDaten * Eingabedaten.AnzahlTaetigkeiten)
+            TaetigkeitenIDs(lngZaehler).Zeit = Eingabedaten.Zeitdauer / (Eingabedaten.AnzahlStandorte * DatenAuswahlKulturAutoKultur.AnzahlDaten * Eingabedaten.AnzahlTaetigkeiten * Eingabedaten.AnzahlMaterialien)
             Taetigkeiten(lngZaehler).Zeit = Math.Round(TaetigkeitenIDs(lngZaehler).Zeit, 3) & " h"
 
             TaetigkeitenIDs(lngZaehler).ID = Zusatzfunktionen.ErstelleID()

@@ -308,6 +308,29 @@ Public Class EingabeKorrekturTests
         Assert.Equal(0, Zeilen("SELECT * FROM taetigkeiten").Rows.Count)
     End Sub
 
+    ''' <summary>
+    ''' Job 3 in der Nutzung 1 (Kulturen/Standortverteilung): nur ein Standort gescannt, die Kulturen
+    ''' des Standorts kommen aus kulturstandorte; Zeit und Mengen werden auf alle Zeilen verteilt,
+    ''' so dass ihre Summen den Eingaben entsprechen.
+    ''' </summary>
+    <Fact>
+    Public Sub EingabeMitBarcodeleser_StandortVerteiltAufSeineKulturen()
+        Verbindung.SQLCommand("UPDATE system SET intBeTaBenutzung = 1 WHERE ID = 0")
+        Verbindung.SQLCommand("INSERT INTO kulturstandorte (KulturID,StandortID,Beginn) VALUES (1001,1001,'2020-01-01'),(1002,1001,'2020-01-01')")
+        Dim f As BeTaDatenEingabe02 = Oeffnen(New BeTaDatenEingabe02)
+        Variablen01.Einstellungen.KontrollfensterZeigenBarcode = False
+        For Each strCode As String In {"200001", "300001", "400001", "500001", "970004", "500002", "970002", "999120", "910001"}
+            Scannen(f, strCode)
+        Next
+
+        Dim dt As DataTable = Zeilen("SELECT KulturID,MaterialID,MaterialMenge,Zeitdauer FROM taetigkeiten")
+        Assert.Equal(4, dt.Rows.Count)
+        Assert.Equal(2.0, dt.Select().Sum(Function(r) CDbl(r("Zeitdauer"))), 3)
+        Assert.Equal(4.0, dt.Select("MaterialID = 1001").Sum(Function(r) CDbl(r("MaterialMenge"))), 3)
+        Assert.Equal(2.0, dt.Select("MaterialID = 1002").Sum(Function(r) CDbl(r("MaterialMenge"))), 3)
+        Assert.Equal(2, dt.Select("KulturID = 1002").Length)
+    End Sub
+
     ''' <summary>Job 3: Zurücksetzen, Kategorie leeren und ungültige Codes.</summary>
     <Fact>
     Public Sub EingabeMitBarcodeleser_LeerenUndUngueltigerCode()
