@@ -62,6 +62,7 @@ Public Class RfidTests
         Hauptfenster.Close()
         Application.DoEvents()
         timMeldungen.Dispose()
+        timModal.Dispose()
         Environment.SetEnvironmentVariable("BETA7_RFID_TAG", Nothing)
         For Each strChip As String In Chips
             IO.File.Delete(strChip)
@@ -123,11 +124,13 @@ Public Class RfidTests
     End Function
 
     ''' <summary>
-    ''' Beantwortet jedes Meldungsfenster (MsgBox) mit OK und merkt sich den Text; bedient einmal das
-    ''' modale Fenster Modal, sobald es sichtbar ist (ein Fehler dabei landet in ModalFehler, das
-    ''' Fenster wird geschlossen).
+    ''' Beantwortet jedes Meldungsfenster (MsgBox) mit OK und merkt sich den Text. Ein zweiter Timer
+    ''' bedient einmal das modale Fenster Modal, sobald es sichtbar ist (ein Fehler dabei landet in
+    ''' ModalFehler, das Fenster wird geschlossen); unter Mono läuft ein Timer nicht in seinem eigenen
+    ''' Tick weiter, daher beantwortet timMeldungen auch Meldungen, die beim Bedienen erscheinen.
     ''' </summary>
     Private WithEvents timMeldungen As New Timer With {.Interval = 100, .Enabled = True}
+    Private WithEvents timModal As New Timer With {.Interval = 100, .Enabled = True}
     Private Modal As Form
     Private ModalBedienen As Action
     Private ModalFehler As Exception
@@ -139,6 +142,9 @@ Public Class RfidTests
                 f.DialogResult = DialogResult.OK
             End If
         Next
+    End Sub
+
+    Private Sub timModal_Tick(sender As Object, e As EventArgs) Handles timModal.Tick
         If Modal IsNot Nothing AndAlso Modal.Visible AndAlso ModalBedienen IsNot Nothing Then
             Dim Bediener As Action = ModalBedienen
             ModalBedienen = Nothing
