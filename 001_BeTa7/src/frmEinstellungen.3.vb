@@ -470,12 +470,12 @@ Partial Public Class frmEinstellungen
         'Kontrollfenster
         BeTaEinstellungen.KontrollfensterZeigenBarcode = Me.chkKontrollfensterZeigenBarcode.Checked
         BeTaEinstellungen.KontrollfensterAutoSpeichernBarcode = Me.chkKontrollfensterAutoSpeichernBarcode.Checked
-        ' The combo's text is stored as typed, not only a value from its list.
-        BeTaEinstellungen.KontrollfensterAutoZeitBarcode = Me.cboKontrollFensterAutoZeitBarcode.Text
+        ' Only a number of seconds above 0 is taken from the combo; other typed text keeps the previous value.
+        If Zusatzfunktionen.CInt2(Me.cboKontrollFensterAutoZeitBarcode.Text) > 0 Then BeTaEinstellungen.KontrollfensterAutoZeitBarcode = Me.cboKontrollFensterAutoZeitBarcode.Text
 
         BeTaEinstellungen.KontrollfensterZeigenMaus = Me.chkKontrollfensterZeigenMaus.Checked
         BeTaEinstellungen.KontrollfensterAutoSpeichernMaus = Me.chkKontrollfensterAutoSpeichernMaus.Checked
-        BeTaEinstellungen.KontrollfensterAutoZeitMaus = Me.cboKontrollFensterAutoZeitMaus.Text
+        If Zusatzfunktionen.CInt2(Me.cboKontrollFensterAutoZeitMaus.Text) > 0 Then BeTaEinstellungen.KontrollfensterAutoZeitMaus = Me.cboKontrollFensterAutoZeitMaus.Text
 
 
         'Programmstart
