@@ -32,6 +32,11 @@ Module mdlDrucken
     ''' Barcodes come out scannable only if a Code 39 font with this family name is installed.
     ''' </summary>
     Dim Font_Barcode As New System.Drawing.Font("Code*3of9", 20, System.Drawing.FontStyle.Regular)
+    ''' <summary>
+    ''' Texts are drawn without clipping at their layout rectangle: Mono's PostScript printing
+    ''' (libgdiplus) otherwise drops every text whose rectangle is only as high as the text.
+    ''' </summary>
+    Dim Format_Text As New System.Drawing.StringFormat(System.Drawing.StringFormatFlags.NoClip)
 
     Dim dtaPersonal As DataTable
     Dim dtaKulturen As DataTable
@@ -88,7 +93,7 @@ Module mdlDrucken
         '*** Kopfzeile drucken ***
         RahmenZeichnenRect(Rechteck_Überschrift00, e, 1)
 
-        e.Graphics.DrawString("BeTa7-Barcodes", Font_Überschriftrahmen, System.Drawing.Brushes.Black, Rechteck_Überschrift01)
+        e.Graphics.DrawString("BeTa7-Barcodes", Font_Überschriftrahmen, System.Drawing.Brushes.Black, Rechteck_Überschrift01, Format_Text)
 
         '*** inhaltlichen Text drucken
         Call DruckeDokument(e)
@@ -97,7 +102,7 @@ Module mdlDrucken
         RahmenZeichnenRect(Rectängle_Fußzeile00, e, 1)
         ' intDruckDokumentSeite goes up on every PrintPage call from the 0 set in
         ' DruckZuruecksetzen, so the first page reads 1.
-        e.Graphics.DrawString(My.Resources.TexteAllgemein.strDruckenSeite & " " & CStr(intDruckDokumentSeite), Font_Fußzeile, System.Drawing.Brushes.Black, Rechteck_Fußzeile01)
+        e.Graphics.DrawString(My.Resources.TexteAllgemein.strDruckenSeite & " " & CStr(intDruckDokumentSeite), Font_Fußzeile, System.Drawing.Brushes.Black, Rechteck_Fußzeile01, Format_Text)
 
     End Sub
     ''' <summary>
@@ -507,7 +512,7 @@ Module mdlDrucken
             Dim TextRect = New RectangleF(dblLeft_Text, dblTEMP_Top_Text, dblWidth_Text, dblHeight_Text)
 
             '*** Text körperlich ausgeben
-            TextGrafik.DrawString(strText, Font_Text, System.Drawing.Brushes.Black, TextRect)
+            TextGrafik.DrawString(strText, Font_Text, System.Drawing.Brushes.Black, TextRect, Format_Text)
 
             '*** Höhe des Seitenrestes angeben
             e.HasMorePages = True
