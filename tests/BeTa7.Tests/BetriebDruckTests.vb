@@ -134,9 +134,18 @@ Public Class BetriebDruckTests
 
 #Region "Betriebe"
     <Fact>
-    Public Sub Neuer_Betrieb_legt_die_Datenbank_an_und_fragt_vor_dem_Ueberschreiben()
+    Public Sub Neuer_Betrieb_verlangt_einen_Namen_legt_an_und_fragt_vor_dem_Ueberschreiben()
         Datenbanken.Add("t_neuer_betrieb")
         TestBetriebLoeschen("t_neuer_betrieb")
+        'ohne Namen: Hinweis, der Dialog bleibt offen
+        Bedienen(Sub() Zentralform.NeuerBetriebToolStripMenuItem.PerformClick(), DialogResult.OK,
+                 Sub(f)
+                     CType(f, frmBetrieb).cmdOK.PerformClick()
+                     Assert.True(f.Visible)
+                     f.Close()
+                 End Sub)
+        Assert.Equal({Texte.strKonvBetriebsnamenFehlt}, Meldungen)
+        Meldungen.Clear()
         Dim Anlegen = Sub()
                           Bedienen(Sub() Zentralform.NeuerBetriebToolStripMenuItem.PerformClick(), DialogResult.Yes,
                                    Sub(f)
