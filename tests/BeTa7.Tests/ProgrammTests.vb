@@ -257,8 +257,8 @@ Public Class ProgrammTests
         End Try
     End Sub
 
-    ''' <summary>Kindprozess-Hälfte des Tests oben; ohne BETA7_KINDTEST tut sie nichts.</summary>
-    <Fact>
+    ''' <summary>Kindprozess-Hälfte des Tests oben; ohne BETA7_KINDTEST wird sie übersprungen.</summary>
+    <KindFact>
     Public Sub Kind_Demo_abgelaufen()
         If Environment.GetEnvironmentVariable("BETA7_KINDTEST") <> "demo" Then Exit Sub
         DBEinstellungen("")
@@ -340,8 +340,8 @@ Public Class ProgrammTests
         End Try
     End Sub
 
-    ''' <summary>Kindprozess-Hälfte des Tests oben; ohne BETA7_KINDTEST tut sie nichts.</summary>
-    <Fact>
+    ''' <summary>Kindprozess-Hälfte des Tests oben; ohne BETA7_KINDTEST wird sie übersprungen.</summary>
+    <KindFact>
     Public Sub Kind_Sprache()
         If Environment.GetEnvironmentVariable("BETA7_KINDTEST") <> "sprache" Then Exit Sub
         'höchstens ein Neustart, auch wenn die Sprache nicht gespeichert würde
@@ -637,5 +637,15 @@ Public Class ProgrammTests
         End Try
     End Sub
 #End Region
+
+End Class
+
+''' <summary>Ein Test, der nur im Kindprozess läuft (BETA7_KINDTEST gesetzt); sonst wird er übersprungen.</summary>
+Public Class KindFactAttribute
+    Inherits FactAttribute
+
+    Public Sub New()
+        If Environment.GetEnvironmentVariable("BETA7_KINDTEST") Is Nothing Then Skip = "nur im Kindprozess"
+    End Sub
 
 End Class
