@@ -46,26 +46,13 @@ Public Class AuswertungTests
                               "(1001,1001,1001,1001,1000,'2024-03-06',9,'')")
 
         ' wie frmZentral.DatenbankVerbindungenHerstellen
-        Dim Uebergabe As New clsBeTa_CL02_DatenUebergabe
-        Uebergabe.DBArt = 1
-        Uebergabe.Server = DBServer
-        Uebergabe.Port = CStr(DBPort)
-        Uebergabe.User = DBUser
-        Uebergabe.Passwort = DBPasswort
-        Uebergabe.Datenbank = TestDB
-        Uebergabe.ProdisModus = False
+        VerbindungsdatenUebergeben(New clsBeTa_CL02_DatenUebergabe, TestDB)
 
-        Hauptfenster = New Form With {.IsMdiContainer = True, .Width = 1200, .Height = 800}
-        Hauptfenster.Show()
-        Application.DoEvents()
+        Hauptfenster = NeuesHauptfenster()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As Form In Hauptfenster.MdiChildren
-            f.Close()
-        Next
-        Hauptfenster.Close()
-        Application.DoEvents()
+        HauptfensterSchliessen(Hauptfenster)
         If Variablen02.blnDBVerbindungOK Then Abfragen02.DB_Schliessen()
         Verbindung.DBSchliessen()
         TestBetriebLoeschen(TestDB)

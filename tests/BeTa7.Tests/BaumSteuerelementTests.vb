@@ -29,9 +29,7 @@ Public Class BaumSteuerelementTests
         Verbindung.SQLCommand("INSERT INTO units (UnitID,UnitName,UnitKuerzel) VALUES (1001,'Kilogramm','kg')")
         Verbindung.SQLCommand("INSERT INTO material (MaterialID,MaterialName,UnitID) VALUES (1001,'Dünger',1001)")
 
-        Hauptfenster = New Form With {.IsMdiContainer = True, .Width = 1200, .Height = 800}
-        Hauptfenster.Show()
-        Application.DoEvents()
+        Hauptfenster = NeuesHauptfenster()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -47,15 +45,13 @@ Public Class BaumSteuerelementTests
 
     ''' <summary>Tätigkeitseingabe öffnen wie frmZentral (Verbindungsdaten über clsBeTa_CL01_DatenUebergabe).</summary>
     Private Function EingabeOeffnen() As BeTaClassLibrary01.BeTaDatenEingabe01
-        Dim Uebergabe As New BeTaClassLibrary01.clsBeTa_CL01_DatenUebergabe With {
-            .DBArt = 1, .Server = DBServer, .Port = CStr(DBPort), .User = DBUser, .Passwort = DBPasswort, .Datenbank = TestDB, .ProdisModus = False}
-        Return Oeffnen(New BeTaClassLibrary01.BeTaDatenEingabe01)
+        VerbindungsdatenUebergeben(New BeTaClassLibrary01.clsBeTa_CL01_DatenUebergabe, TestDB)
+        Return MdiKindOeffnen(Hauptfenster, New BeTaClassLibrary01.BeTaDatenEingabe01)
     End Function
 
     ''' <summary>Verbindungsdaten für PelriRio wie frmZentral (clsBeTa_CL03_DatenUebergabe).</summary>
     Private Sub StammdatenVerbindung()
-        Dim Uebergabe As New PelriRio.clsBeTa_CL03_DatenUebergabe With {
-            .DBArt = 1, .Server = DBServer, .Port = CStr(DBPort), .User = DBUser, .Passwort = DBPasswort, .Datenbank = TestDB, .ProdisModus = False}
+        VerbindungsdatenUebergeben(New PelriRio.clsBeTa_CL03_DatenUebergabe, TestDB)
     End Sub
 
     ''' <summary>
@@ -72,23 +68,6 @@ Public Class BaumSteuerelementTests
         tim.Start()
         Return tim
     End Function
-
-    Private Function Oeffnen(Of T As Form)(Fenster As T) As T
-        Fenster.MdiParent = Hauptfenster
-        Fenster.Visible = True
-        Fenster.SetBounds(0, 0, 1150, 700)
-        Application.DoEvents()
-        Return Fenster
-    End Function
-
-    ''' <summary>Linksklick auf den Knoten mit dem Namen strKnoten, wie ihn der Baum meldet.</summary>
-    Private Sub Klicken(uco As ucoBeTa_DD_DatenEingabe, strKnoten As String)
-        uco.tvwDaten.ExpandAll()
-        Dim Knoten As TreeNode = uco.tvwDaten.Nodes.Find(strKnoten, True)(0)
-        Dim Methode As MethodInfo = GetType(TreeView).GetMethod("OnNodeMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic)
-        Methode.Invoke(uco.tvwDaten, {New TreeNodeMouseClickEventArgs(Knoten, MouseButtons.Left, 1, Knoten.Bounds.X + 4, Knoten.Bounds.Y + 2)})
-        Application.DoEvents()
-    End Sub
 
     Private Function Namen(Knoten As TreeNodeCollection) As String
         Return String.Join(",", Knoten.Cast(Of TreeNode).Select(Function(k) k.Name))
@@ -128,15 +107,15 @@ Public Class BaumSteuerelementTests
         Dim f As BeTaClassLibrary01.BeTaDatenEingabe01 = EingabeOeffnen()
         Dim Auswahl As BrateLor.clsDatenAuswahl = f.DatenPersonal.Datenauswahl
 
-        Klicken(f.DatenPersonal, "E1003")
-        Klicken(f.DatenPersonal, "G1011")
+        KnotenAnklicken(f.DatenPersonal, "E1003")
+        KnotenAnklicken(f.DatenPersonal, "G1011")
         Assert.Equal(2, Auswahl.AnzahlDaten)
         Assert.Equal(1003, Auswahl(1).Key)
         Assert.Equal("Eva Roth", Auswahl(1).Text)
         Assert.Equal(1002, Auswahl(2).Key)
         Assert.Equal("Paul Huber", Auswahl(2).Text)
 
-        Klicken(f.DatenPersonal, "E1003")
+        KnotenAnklicken(f.DatenPersonal, "E1003")
         Assert.Equal(1, Auswahl.AnzahlDaten)
         Assert.Equal(1002, Auswahl(1).Key)
     End Sub
@@ -151,13 +130,13 @@ Public Class BaumSteuerelementTests
         Dim f As BeTaClassLibrary01.BeTaDatenEingabe01 = EingabeOeffnen()
         Assert.Equal("E1001,E1002", Namen(f.DatenStandorte.tvwDaten.Nodes))
 
-        Klicken(f.DatenKulturen, "E1002")
+        KnotenAnklicken(f.DatenKulturen, "E1002")
         Assert.Equal("E1002", Namen(f.DatenStandorte.tvwDaten.Nodes))
 
-        Klicken(f.DatenKulturen, "E1002")
+        KnotenAnklicken(f.DatenKulturen, "E1002")
         Assert.Equal("E1001,E1002", Namen(f.DatenStandorte.tvwDaten.Nodes))
         ' die Standorte dürfen nun wieder die Kulturen filtern
-        Klicken(f.DatenStandorte, "E1001")
+        KnotenAnklicken(f.DatenStandorte, "E1001")
         Assert.Equal("E1001", Namen(f.DatenKulturen.tvwDaten.Nodes))
     End Sub
 
@@ -165,7 +144,7 @@ Public Class BaumSteuerelementTests
     <Fact>
     Public Sub Material_MengeUndEinheit()
         Dim f As BeTaClassLibrary01.BeTaDatenEingabe01 = EingabeOeffnen()
-        Klicken(f.DatenMaterialeinsatz, "E1001")
+        KnotenAnklicken(f.DatenMaterialeinsatz, "E1001")
         Dim txtMenge As TextBox = CType(f.DatenMaterialeinsatz.panMaterial.Controls("txtMenge1001"), TextBox)
         txtMenge.Text = "2,5"
 
@@ -183,7 +162,7 @@ Public Class BaumSteuerelementTests
     <Fact>
     Public Sub Stammdaten_ZiehenAufGruppe()
         StammdatenVerbindung()
-        Dim f As PelriRio.BeTaStammdaten = Oeffnen(New PelriRio.BeTaStammdaten)
+        Dim f As PelriRio.BeTaStammdaten = MdiKindOeffnen(Hauptfenster, New PelriRio.BeTaStammdaten)
         Dim uco As ucoBeTa_DD_DatenEingabe = f.DatenPersonal
         Dim Gemeldet As New List(Of String)
         AddHandler uco.EditStammdatenVerschieben, Sub(k As Integer, key As Integer, g As Integer) Gemeldet.Add(k & "/" & key & "/" & g)
@@ -211,7 +190,7 @@ Public Class BaumSteuerelementTests
     <Fact>
     Public Sub Stammdaten_BefehleMeldenKeyUndGruppe()
         StammdatenVerbindung()
-        Dim f As PelriRio.BeTaStammdaten = Oeffnen(New PelriRio.BeTaStammdaten)
+        Dim f As PelriRio.BeTaStammdaten = MdiKindOeffnen(Hauptfenster, New PelriRio.BeTaStammdaten)
         Dim uco As ucoBeTa_DD_DatenEingabe = f.DatenPersonal
         Dim Gemeldet As New List(Of String)
         AddHandler uco.EditStammdaten, Sub(k As Integer, key As Integer, g As Boolean, a As Integer) Gemeldet.Add(k & "/" & key & "/" & g & "/" & a)
@@ -243,8 +222,8 @@ Public Class BaumSteuerelementTests
         f.Show()
         Application.DoEvents()
 
-        Klicken(f.DatenStandorte, "G1010")
-        Klicken(f.DatenStandorte, "E1002")
+        KnotenAnklicken(f.DatenStandorte, "G1010")
+        KnotenAnklicken(f.DatenStandorte, "E1002")
         f.Close()
 
         Dim dt As New DataTable

@@ -22,7 +22,7 @@ Public Class BetriebDruckTests
 #Region "Umgebung"
     Public Sub New()
         Directory.CreateDirectory(strOrdner)
-        intDBArt = 1 : strServer = DBServer : strPort = CStr(DBPort) : strUser = DBUser : strPasswort = DBPasswort : strDatenbank = ""
+        ProgrammVerbindungsdaten("")
         strProgrammPfad = strOrdner : strProgrammVersion = "7.0.0"
         lngZentralHoehe = 600 : lngZentralBreite = 800 : lngZentralLinks = 0 : lngZentralOben = 0 : lngZentralStatus = 0
         Zentralform = New frmZentral
@@ -60,7 +60,7 @@ Public Class BetriebDruckTests
                                    erledigt.Add(f)
                                    Dim fd = If(f.GetType().Name = "DialogForm", TryCast(f.GetType().GetField("owner", flags).GetValue(f), FileDialog), Nothing)
                                    If f.GetType().Name = "MessageBoxForm" Then
-                                       Meldungen.Add(CStr(f.GetType().GetField("msgbox_text", flags).GetValue(f)))
+                                       Meldungen.Add(Meldungstext(f))
                                        f.DialogResult = antwort
                                    ElseIf fd IsNot Nothing Then
                                        'Dateiname eintippen und Öffnen/Speichern drücken
@@ -107,22 +107,6 @@ Public Class BetriebDruckTests
         strDatenbank = strDB
         Zentralform.DatenbankVerbindungenHerstellen(True)
     End Sub
-
-    ''' <summary>
-    ''' Der Dialog wird aktiv wie unter einem Fenstermanager (Xvfb hat keinen, Mono meldet dann kein
-    ''' Activated); sein Activated-Handler liest die Datenbankliste.
-    ''' </summary>
-    Private Sub Aktivieren(f As Form)
-        GetType(Form).GetMethod("OnActivated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {EventArgs.Empty})
-    End Sub
-
-    Private Function Wert(strDB As String, strSQL As String) As String
-        Dim db = NeueVerbindung(strDB)
-        Dim dt As New DataTable
-        db.SQLSelect(strSQL, dt)
-        db.DBSchliessen()
-        Return CStr(dt.Rows(0)(0))
-    End Function
 
     Private Function Datenbankliste() As String()
         Dim db = NeueVerbindung("")

@@ -26,29 +26,16 @@ Public Class EingabeKorrekturTests
         Verbindung.SQLCommand("INSERT INTO material (MaterialID,MaterialName,Barcode,UnitID) VALUES (1001,'Dünger',500001,1001),(1002,'Kalk',500002,1001)")
 
         ' wie frmZentral.DatenbankVerbindungenHerstellen
-        Dim Uebergabe As New clsBeTa_CL01_DatenUebergabe
-        Uebergabe.DBArt = 1
-        Uebergabe.Server = DBServer
-        Uebergabe.Port = CStr(DBPort)
-        Uebergabe.User = DBUser
-        Uebergabe.Passwort = DBPasswort
-        Uebergabe.Datenbank = TestDB
-        Uebergabe.ProdisModus = False
+        VerbindungsdatenUebergeben(New clsBeTa_CL01_DatenUebergabe, TestDB)
 
-        Hauptfenster = New Form With {.IsMdiContainer = True, .Width = 1200, .Height = 800}
-        Hauptfenster.Show()
-        Application.DoEvents()
+        Hauptfenster = NeuesHauptfenster()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         timMeldungen.Dispose()
         ' die Spaltenreihenfolge des Tagebuchs wird beim Schließen gespeichert: Grundeinstellung
         Variablen01.Einstellungen.ReihenfolgeTagebuch = New BrateLor.clsReihenfolgeTagebuch
-        For Each f As Form In Hauptfenster.MdiChildren
-            f.Close()
-        Next
-        Hauptfenster.Close()
-        Application.DoEvents()
+        HauptfensterSchliessen(Hauptfenster)
         If Variablen01.blnDBVerbindungOK Then BeTaClassLibrary01.mdlDBAbfragen.DB_Schliessen()
         Verbindung.DBSchliessen()
         TestBetriebLoeschen(TestDB)
@@ -64,12 +51,6 @@ Public Class EingabeKorrekturTests
         Fenster.Width = 1150
         Application.DoEvents()
         Return Fenster
-    End Function
-
-    Private Function Zeilen(strSQL As String) As DataTable
-        Dim dt As New DataTable
-        Assert.True(Verbindung.SQLSelect(strSQL, dt), strSQL)
-        Return dt
     End Function
 
     ''' <summary>
@@ -88,21 +69,6 @@ Public Class EingabeKorrekturTests
                 Exit For
             End If
         Next
-    End Sub
-
-    ''' <summary>Meldet dem Fenster Activated, wie es ein Fenstermanager tut (Xvfb hat keinen).</summary>
-    Private Shared Sub Aktivieren(f As Form)
-        GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {EventArgs.Empty})
-        Application.DoEvents()
-    End Sub
-
-    ''' <summary>Wartet, bis Bedingung erfüllt ist (höchstens Sekunden), und lässt die Oberfläche laufen.</summary>
-    Private Sub Warten(Bedingung As Func(Of Boolean), Optional Sekunden As Integer = 10)
-        Dim Ende As Date = Now.AddSeconds(Sekunden)
-        Do Until Bedingung() OrElse Now > Ende
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
     End Sub
 
 #End Region
@@ -135,14 +101,14 @@ Public Class EingabeKorrekturTests
         f.cmdSpeichern.PerformClick()
         Application.DoEvents()
         Assert.True(Variablen01.KontrolleEingabe.Visible)
-        Assert.Equal(0, Zeilen("SELECT * FROM taetigkeiten").Rows.Count)
+        Assert.Equal(0, Zeilen(Verbindung, "SELECT * FROM taetigkeiten").Rows.Count)
         ' die angezeigte Kategorie Material ist angehakt
         Assert.True(f.clbAnzeige.GetItemChecked(4))
 
         Variablen01.KontrolleEingabe.cmdSpeichernKo.PerformClick()
         Application.DoEvents()
 
-        Dim dt As DataTable = Zeilen("SELECT PersonalID,KulturID,StandortID,TaetigkeitID,MaterialID,MaterialMenge,Bemerkung,Datum,Zeitdauer,EingabeID FROM taetigkeiten ORDER BY PersonalID,MaterialID")
+        Dim dt As DataTable = Zeilen(Verbindung, "SELECT PersonalID,KulturID,StandortID,TaetigkeitID,MaterialID,MaterialMenge,Bemerkung,Datum,Zeitdauer,EingabeID FROM taetigkeiten ORDER BY PersonalID,MaterialID")
         Assert.Equal(4, dt.Rows.Count)
         For i As Integer = 0 To 3
             Dim r As DataRow = dt.Rows(i)
@@ -194,7 +160,7 @@ Public Class EingabeKorrekturTests
             f.cmdSpeichern.PerformClick()
             Application.DoEvents()
 
-            Dim dt As DataTable = Zeilen("SELECT PersonalID,KulturID,StandortID,TaetigkeitID,MaterialID,MaterialMenge,Datum,Zeitdauer FROM taetigkeiten")
+            Dim dt As DataTable = Zeilen(Verbindung, "SELECT PersonalID,KulturID,StandortID,TaetigkeitID,MaterialID,MaterialMenge,Datum,Zeitdauer FROM taetigkeiten")
             Assert.Equal(1, dt.Rows.Count)
             Dim r As DataRow = dt.Rows(0)
             Assert.Equal(New Date(2026, 3, 5), CDate(r("Datum")))
@@ -223,7 +189,7 @@ Public Class EingabeKorrekturTests
         Assert.True(Variablen01.KontrolleEingabe.Visible)
         Warten(Function() Variablen01.KontrolleEingabe.IsDisposed OrElse Not Variablen01.KontrolleEingabe.Visible, 5)
 
-        Assert.Equal(1, Zeilen("SELECT * FROM taetigkeiten WHERE PersonalID = 1001 AND Zeitdauer = 1").Rows.Count)
+        Assert.Equal(1, Zeilen(Verbindung, "SELECT * FROM taetigkeiten WHERE PersonalID = 1001 AND Zeitdauer = 1").Rows.Count)
     End Sub
 
     ''' <summary>
@@ -243,14 +209,14 @@ Public Class EingabeKorrekturTests
         f.cmdSpeichern.PerformClick()
         Variablen01.KontrolleEingabe.cmdZurueck.PerformClick()
         Application.DoEvents()
-        Assert.Equal(0, Zeilen("SELECT * FROM taetigkeiten").Rows.Count)
+        Assert.Equal(0, Zeilen(Verbindung, "SELECT * FROM taetigkeiten").Rows.Count)
         Assert.Equal(0, f.DatenStandorte.Datenauswahl.AnzahlDaten)
 
         f.DatenStandorte.Datenauswahl.Add(1001, "Haus 1")
         f.cmdSpeichern.PerformClick()
         Variablen01.KontrolleEingabe.cmdSpeichernKo.PerformClick()
         Application.DoEvents()
-        Dim dt As DataTable = Zeilen("SELECT StandortID,MaterialID FROM taetigkeiten")
+        Dim dt As DataTable = Zeilen(Verbindung, "SELECT StandortID,MaterialID FROM taetigkeiten")
         Assert.Equal(1, dt.Rows.Count)
         Assert.Equal(1001, CInt(dt.Rows(0)("StandortID")))
     End Sub
@@ -275,6 +241,7 @@ Public Class EingabeKorrekturTests
         Assert.False(f.panDBInfo.Visible)
         ' das aktivierte Fenster setzt den Fokus ins Scannerfeld und meldet den Scanner bereit
         Aktivieren(f)
+        Application.DoEvents()
         Assert.Equal("BeTa wartet auf eine Scannereingabe!", f.lblStatusBarcodeLeser.Text)
         Variablen01.Einstellungen.KontrollfensterZeigenBarcode = False
 
@@ -290,7 +257,7 @@ Public Class EingabeKorrekturTests
         Assert.Equal(12.0F, f.DatenauswahlMaterial.Amount(1001))
 
         Scannen(f, "910001")
-        Dim dt As DataTable = Zeilen("SELECT PersonalID,KulturID,StandortID,TaetigkeitID,MaterialID,MaterialMenge,Datum,Zeitdauer FROM taetigkeiten")
+        Dim dt As DataTable = Zeilen(Verbindung, "SELECT PersonalID,KulturID,StandortID,TaetigkeitID,MaterialID,MaterialMenge,Datum,Zeitdauer FROM taetigkeiten")
         Assert.Equal(1, dt.Rows.Count)
         Dim r As DataRow = dt.Rows(0)
         Assert.Equal(1001, CInt(r("PersonalID")))
@@ -305,7 +272,7 @@ Public Class EingabeKorrekturTests
         Assert.Equal(0, f.DatenauswahlMaterial.AnzahlDaten)
 
         Scannen(f, "910008")
-        Assert.Equal(0, Zeilen("SELECT * FROM taetigkeiten").Rows.Count)
+        Assert.Equal(0, Zeilen(Verbindung, "SELECT * FROM taetigkeiten").Rows.Count)
     End Sub
 
     ''' <summary>
@@ -323,7 +290,7 @@ Public Class EingabeKorrekturTests
             Scannen(f, strCode)
         Next
 
-        Dim dt As DataTable = Zeilen("SELECT KulturID,MaterialID,MaterialMenge,Zeitdauer FROM taetigkeiten")
+        Dim dt As DataTable = Zeilen(Verbindung, "SELECT KulturID,MaterialID,MaterialMenge,Zeitdauer FROM taetigkeiten")
         Assert.Equal(4, dt.Rows.Count)
         Assert.Equal(2.0, dt.Select().Sum(Function(r) CDbl(r("Zeitdauer"))), 3)
         Assert.Equal(4.0, dt.Select("MaterialID = 1001").Sum(Function(r) CDbl(r("MaterialMenge"))), 3)
@@ -390,7 +357,7 @@ Public Class EingabeKorrekturTests
         Antwort = DialogResult.Yes
         k.cmdLoeschen.PerformClick()
         Application.DoEvents()
-        Assert.Equal(2, Zeilen("SELECT * FROM taetigkeiten").Rows.Count)
+        Assert.Equal(2, Zeilen(Verbindung, "SELECT * FROM taetigkeiten").Rows.Count)
         Assert.Equal(1, k.btbAnzeige.AnzahlZeilen)
     End Sub
 
@@ -434,6 +401,7 @@ Public Class EingabeKorrekturTests
                                  If Variablen01.EinzelKorrektur IsNot Nothing AndAlso Variablen01.EinzelKorrektur.Visible Then
                                      tim.Stop()
                                      Aktivieren(Variablen01.EinzelKorrektur)
+                                     Application.DoEvents()
                                      Eingabe(Variablen01.EinzelKorrektur)
                                      Variablen01.EinzelKorrektur.cmdOK.PerformClick()
                                  End If
@@ -457,7 +425,7 @@ Public Class EingabeKorrekturTests
         ZelleAendern(t, 6, Sub(d) d.txtDatum.Text = "10.03.2026")
         ZelleAendern(t, 8, Sub(d) d.txtZeitdauer.Text = "0,75")
 
-        Dim r As DataRow = Zeilen("SELECT PersonalID,Datum,Zeitdauer FROM taetigkeiten WHERE TaetigkeitenID = " & intID).Rows(0)
+        Dim r As DataRow = Zeilen(Verbindung, "SELECT PersonalID,Datum,Zeitdauer FROM taetigkeiten WHERE TaetigkeitenID = " & intID).Rows(0)
         Assert.Equal(1002, CInt(r("PersonalID")))
         Assert.Equal(New Date(2026, 3, 10), CDate(r("Datum")))
         Assert.Equal(0.75, CDbl(r("Zeitdauer")), 3)

@@ -55,11 +55,7 @@ Public Class ProdisTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If BeTa7.Zentralform IsNot Nothing AndAlso Not BeTa7.Zentralform.IsDisposed Then
-            For Each f As Form In BeTa7.Zentralform.MdiChildren
-                f.Close()
-            Next
-            BeTa7.Zentralform.Close()
-            Application.DoEvents()
+            HauptfensterSchliessen(BeTa7.Zentralform)
         End If
         BeTa7.Zentralform = Nothing
         ' die Teile wieder im BeTa7-Modus, wie nach einem Start ohne ProdIS
@@ -105,14 +101,6 @@ Public Class ProdisTests
         Assert.NotNull(BeTa7.Zentralform)
         Return BeTa7.Zentralform
     End Function
-
-    ''' <summary>Linksklick auf den Knoten strKnoten des Baums, wie ihn der Baum meldet.</summary>
-    Private Sub Klicken(uco As ucoBeTa_DD_DatenEingabe, strKnoten As String)
-        uco.tvwDaten.ExpandAll()
-        Dim Knoten As TreeNode = uco.tvwDaten.Nodes.Find(strKnoten, True)(0)
-        GetType(TreeView).GetMethod("OnNodeMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(uco.tvwDaten, {New TreeNodeMouseClickEventArgs(Knoten, MouseButtons.Left, 1, Knoten.Bounds.X + 4, Knoten.Bounds.Y + 2)})
-        Application.DoEvents()
-    End Sub
 
     ''' <summary>Namen aller Knoten des Baums (auch eingeklappter), z.B. "G0001,E1011".</summary>
     Private Function Knoten(uco As ucoBeTa_DD_DatenEingabe) As String
@@ -163,11 +151,11 @@ Public Class ProdisTests
         Assert.Equal(5, f.clbAnzeige.Items.Count)
         Assert.False(f.DatenStandorte.Visible)
 
-        Klicken(f.DatenPersonal, "E1001")
-        Klicken(f.DatenPersonal, "E1002")
-        Klicken(f.DatenKulturen, "E1012")
-        Klicken(f.DatenTaetigkeiten, "E1021")
-        Klicken(f.DatenMaterialeinsatz, "E1031")
+        KnotenAnklicken(f.DatenPersonal, "E1001")
+        KnotenAnklicken(f.DatenPersonal, "E1002")
+        KnotenAnklicken(f.DatenKulturen, "E1012")
+        KnotenAnklicken(f.DatenTaetigkeiten, "E1021")
+        KnotenAnklicken(f.DatenMaterialeinsatz, "E1031")
         f.DatenMaterialeinsatz.panMaterial.Controls("txtMenge1031").Text = "6"
         f.mocDatum.SetDate(New Date(2026, 3, 5))
         f.cboZeitdauerStunden.SelectedIndex = 2

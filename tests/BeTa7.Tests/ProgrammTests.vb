@@ -84,7 +84,7 @@ Public Class ProgrammTests
         AddHandler tMeldung.Tick, Sub()
                                       For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                                           If f.GetType().Name <> "MessageBoxForm" OrElse Not f.Visible OrElse Not erledigt.Add(f) Then Continue For
-                                          Dim strText As String = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+                                          Dim strText As String = Meldungstext(f)
                                           Meldungen.Add(strText)
                                           Dim strDatei As String = Environment.GetEnvironmentVariable("BETA7_KINDAUSGABE")
                                           If strDatei <> "" Then File.AppendAllText(strDatei, strText & vbLf)
@@ -160,14 +160,6 @@ Public Class ProgrammTests
         psi.EnvironmentVariables("BETA7_KINDTEST") = strKind
         psi.EnvironmentVariables("BETA7_KINDAUSGABE") = strAusgabe
         Return psi
-    End Function
-
-    Private Function Wert(strSQL As String) As String
-        Dim db = NeueVerbindung(strDB)
-        Dim dt As New DataTable
-        db.SQLSelect(strSQL, dt)
-        db.DBSchliessen()
-        Return CStr(dt.Rows(0)(0))
     End Function
 #End Region
 
@@ -459,8 +451,8 @@ Public Class ProgrammTests
             Assert.True(blnGeprueft)
             Assert.Equal(3, BeTaEinstellungen.BeTaBenutzung)
             Assert.Equal("Sorten", KategorienDaten.KulturenName)
-            Assert.Equal("3", Wert("SELECT intBeTaBenutzung FROM system WHERE ID = 0"))
-            Assert.Equal("Sorten", Wert("SELECT strNeuerNameKultur FROM beta7 WHERE ID = 0"))
+            Assert.Equal("3", Wert(strDB, "SELECT intBeTaBenutzung FROM system WHERE ID = 0"))
+            Assert.Equal("Sorten", Wert(strDB, "SELECT strNeuerNameKultur FROM beta7 WHERE ID = 0"))
         Finally
             TestBetriebLoeschen(strDB)
         End Try
@@ -488,10 +480,10 @@ Public Class ProgrammTests
                                  d.cmdOK.PerformClick()
                              End Sub)
             Assert.Empty(Meldungen)                                   'keine Frage nach einer DB-Änderung
-            Assert.Equal("4", Wert("SELECT intBeTaBenutzung FROM system WHERE ID = 0"))
-            Assert.Equal("Mitarbeiter", Wert("SELECT strNeuerNamePersonal FROM beta7 WHERE ID = 0"))
-            Assert.Equal("Flächen", Wert("SELECT strNeuerNameStandorte FROM beta7 WHERE ID = 0"))
-            Assert.Equal("", Wert("SELECT strNeuerNameErlaeuterungen FROM beta7 WHERE ID = 0"))
+            Assert.Equal("4", Wert(strDB, "SELECT intBeTaBenutzung FROM system WHERE ID = 0"))
+            Assert.Equal("Mitarbeiter", Wert(strDB, "SELECT strNeuerNamePersonal FROM beta7 WHERE ID = 0"))
+            Assert.Equal("Flächen", Wert(strDB, "SELECT strNeuerNameStandorte FROM beta7 WHERE ID = 0"))
+            Assert.Equal("", Wert(strDB, "SELECT strNeuerNameErlaeuterungen FROM beta7 WHERE ID = 0"))
             Assert.Equal("Mitarbeiter", KategorienDaten.PersonalName)
             Assert.Equal(Texte.BemerkungenName, KategorienDaten.BemerkungenName)
 
@@ -603,7 +595,7 @@ Public Class ProgrammTests
                                  d.cmdOK.PerformClick()
                              End Sub, DialogResult.Yes)
             Assert.Equal(Texte.strRFIDWarnung, Meldungen.Single())
-            Assert.Equal("1", Wert("SELECT intRFIDModus FROM system WHERE ID = 0"))
+            Assert.Equal("1", Wert(strDB, "SELECT intRFIDModus FROM system WHERE ID = 0"))
             For Each strPasswort As String In {"falsch", "geheim"}
                 Dim blnOffen As Boolean
                 OptionenBedienen(Sub(d)
@@ -628,7 +620,7 @@ Public Class ProgrammTests
                                  End Sub)
                 Assert.Equal(strPasswort = "geheim", blnOffen)
             Next
-            Assert.Equal("0", Wert("SELECT intRFIDModus FROM system WHERE ID = 0"))
+            Assert.Equal("0", Wert(strDB, "SELECT intRFIDModus FROM system WHERE ID = 0"))
             Assert.False(BeTaEinstellungen.RFIDModus)
         Finally
             Environment.SetEnvironmentVariable("BETA7_RFID_TAG", Nothing)

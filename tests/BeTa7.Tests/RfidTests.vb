@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports Xunit
 Imports BeTa7
 Imports Zentral = BeTa7.mdlVariablen
@@ -40,27 +39,16 @@ Public Class RfidTests
         Verbindung.SQLCommand("INSERT INTO stdtaetigkeiten (StdTaetigkeitID,Taetigkeiten,Barcode) VALUES (1001,'Gießen',400001)")
 
         ' wie frmZentral.DatenbankVerbindungenHerstellen mit den Werten aus der Registry
-        Zentral.intDBArt = 1
-        Zentral.strServer = DBServer
-        Zentral.strPort = CStr(DBPort)
-        Zentral.strUser = DBUser
-        Zentral.strPasswort = DBPasswort
-        Zentral.strDatenbank = TestDB
+        ProgrammVerbindungsdaten(TestDB)
         Zentrale = New frmZentral
         Zentrale.DatenbankVerbindungenHerstellen()
         Assert.True(Zentral.BeTaEinstellungen.RFIDModus)
 
-        Hauptfenster = New Form With {.IsMdiContainer = True, .Width = 1200, .Height = 800}
-        Hauptfenster.Show()
-        Application.DoEvents()
+        Hauptfenster = NeuesHauptfenster()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As Form In Hauptfenster.MdiChildren
-            f.Close()
-        Next
-        Hauptfenster.Close()
-        Application.DoEvents()
+        HauptfensterSchliessen(Hauptfenster)
         timMeldungen.Dispose()
         timModal.Dispose()
         Environment.SetEnvironmentVariable("BETA7_RFID_TAG", Nothing)
@@ -97,32 +85,6 @@ Public Class RfidTests
         Environment.SetEnvironmentVariable("BETA7_RFID_TAG", strChip)
     End Sub
 
-    ''' <summary>Öffnet ein Fenster als MDI-Kind, wie frmZentral.</summary>
-    Private Function Oeffnen(Of T As Form)(Fenster As T) As T
-        Fenster.MdiParent = Hauptfenster
-        Fenster.Visible = True
-        Fenster.SetBounds(0, 0, 1150, 700)
-        Application.DoEvents()
-        Return Fenster
-    End Function
-
-    ''' <summary>Wartet, bis Bedingung erfüllt ist (höchstens Sekunden), und lässt die Oberfläche laufen.</summary>
-    Private Sub Warten(Bedingung As Func(Of Boolean), Optional Sekunden As Integer = 5)
-        Dim Ende As Date = Now.AddSeconds(Sekunden)
-        Do Until Bedingung() OrElse Now > Ende
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-        Assert.True(Bedingung())
-    End Sub
-
-    ''' <summary>Ein privates Feld eines Fensters (WithEvents-Felder tragen einen Unterstrich).</summary>
-    Private Shared Function Privat(Of T)(obj As Object, strName As String) As T
-        Dim Feld As FieldInfo = obj.GetType().GetField(strName, BindingFlags.NonPublic Or BindingFlags.Instance)
-        If Feld Is Nothing Then Feld = obj.GetType().GetField("_" & strName, BindingFlags.NonPublic Or BindingFlags.Instance)
-        Return CType(Feld.GetValue(obj), T)
-    End Function
-
     ''' <summary>
     ''' Beantwortet jedes Meldungsfenster (MsgBox) mit OK und merkt sich den Text. Ein zweiter Timer
     ''' bedient einmal das modale Fenster Modal, sobald es sichtbar ist (ein Fehler dabei landet in
@@ -138,7 +100,7 @@ Public Class RfidTests
     Private Sub timMeldungen_Tick(sender As Object, e As EventArgs) Handles timMeldungen.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If f.Visible AndAlso f.GetType().Name = "MessageBoxForm" Then
-                Meldungen.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                Meldungen.Add(Meldungstext(f))
                 f.DialogResult = DialogResult.OK
             End If
         Next
@@ -185,14 +147,14 @@ Public Class RfidTests
                             Dim d As frmEinstellungen = Zentral.Einstellungen
                             Dim Abdeckung As Panel = Privat(Of Panel)(d, "panAbdeckung")
                             blnAbgedeckt = Abdeckung.Visible
-                            Warten(Function() Not Abdeckung.Visible)
+                            Assert.True(Warten(Function() Not Abdeckung.Visible, 5))
                             blnFrei = Not Abdeckung.Visible
-                            Warten(Function() d.butKarteCodieren.Enabled)
+                            Assert.True(Warten(Function() d.butKarteCodieren.Enabled, 5))
                             ' leeren Chip auflegen, Paul Huber wählen, codieren
                             Auflegen(ChipLeer)
                             d.cboRFIDPersonal.SelectedIndex = d.cboRFIDPersonal.Items.Cast(Of Object).ToList().FindIndex(Function(i) i.ToString() = "Paul Huber")
                             d.butKarteCodieren.PerformClick()
-                            Warten(Function() d.lblRFIDEmpfang.Text = "Paul Huber")
+                            Assert.True(Warten(Function() d.lblRFIDEmpfang.Text = "Paul Huber", 5))
                             strEmpfang = d.lblRFIDEmpfang.Text
                             d.cmdAbbrechen.PerformClick()
                         End Sub
@@ -218,15 +180,6 @@ Public Class RfidTests
 
 #Region "Eingabefenster: Chip wählt die Person"
 
-    ''' <summary>Linksklick auf den Knoten strKnoten eines Baums, wie ihn der Baum meldet.</summary>
-    Private Shared Sub Klicken(uco As BeTa_DD_DatenEingabe.ucoBeTa_DD_DatenEingabe, strKnoten As String)
-        uco.tvwDaten.ExpandAll()
-        Dim Knoten As TreeNode = uco.tvwDaten.Nodes.Find(strKnoten, True)(0)
-        GetType(TreeView).GetMethod("OnNodeMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(uco.tvwDaten,
-            {New TreeNodeMouseClickEventArgs(Knoten, MouseButtons.Left, 1, Knoten.Bounds.X + 4, Knoten.Bounds.Y + 2)})
-        Application.DoEvents()
-    End Sub
-
     ''' <summary>
     ''' Job 2, Eingabe mit Maus: Paul Hubers Chip wählt ihn und sperrt die Personalauswahl (ein Klick
     ''' auf Eva Roth ändert nichts); ein unbekannter Chip löscht alle Eingaben; der Admin-Chip wählt
@@ -238,29 +191,29 @@ Public Class RfidTests
         Dim ChipUnbekannt As String = Chip(&H22, "9999999999999999")
         Dim ChipAdmin As String = Chip(&H33, IDAdmin)
         Auflegen(ChipHuber)
-        Dim f As BeTaClassLibrary01.BeTaDatenEingabe01 = Oeffnen(New BeTaClassLibrary01.BeTaDatenEingabe01 With {.TouchscreenModus = False})
+        Dim f As BeTaClassLibrary01.BeTaDatenEingabe01 = MdiKindOeffnen(Hauptfenster, New BeTaClassLibrary01.BeTaDatenEingabe01 With {.TouchscreenModus = False})
         Dim Personal As BrateLor.clsDatenAuswahl = f.DatenPersonal.Datenauswahl
 
-        Warten(Function() Personal.AnzahlDaten = 1)
+        Assert.True(Warten(Function() Personal.AnzahlDaten = 1, 5))
         Assert.Equal({1002, 1}, {Personal(1).Key, Personal.AnzahlDaten})
         Assert.True(Personal.Gesperrt)
-        Klicken(f.DatenPersonal, "E1003")
+        KnotenAnklicken(f.DatenPersonal, "E1003")
         Assert.Equal({1002, 1}, {Personal(1).Key, Personal.AnzahlDaten})
-        Klicken(f.DatenTaetigkeiten, "E1001")
+        KnotenAnklicken(f.DatenTaetigkeiten, "E1001")
         f.cboZeitdauerStunden.SelectedIndex = 2
         Assert.Equal(1, f.DatenTaetigkeiten.Datenauswahl.AnzahlDaten)
 
         Auflegen(ChipUnbekannt)
-        Warten(Function() Personal.AnzahlDaten = 0)
+        Assert.True(Warten(Function() Personal.AnzahlDaten = 0, 5))
         Assert.Equal(0, f.DatenTaetigkeiten.Datenauswahl.AnzahlDaten)
         Assert.Equal(0, f.cboZeitdauerStunden.SelectedIndex)
         Assert.True(Personal.Gesperrt)
 
         Auflegen(ChipAdmin)
-        Warten(Function() Personal.AnzahlDaten = 1)
+        Assert.True(Warten(Function() Personal.AnzahlDaten = 1, 5))
         Assert.Equal(1001, Personal(1).Key)
         Assert.False(Personal.Gesperrt)
-        Klicken(f.DatenPersonal, "E1003")
+        KnotenAnklicken(f.DatenPersonal, "E1003")
         Assert.Equal({1001, 1003}, {Personal(1).Key, Personal(2).Key})
         Assert.Empty(Meldungen)
     End Sub
@@ -276,14 +229,14 @@ Public Class RfidTests
         Dim ChipUnbekannt As String = Chip(&H22, "9999999999999999")
         Dim ChipAdmin As String = Chip(&H33, IDAdmin)
         Auflegen(ChipHuber)
-        Dim f As BeTaClassLibrary01.BeTaDatenEingabe02 = Oeffnen(New BeTaClassLibrary01.BeTaDatenEingabe02)
-        GetType(Form).GetMethod("OnActivated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {EventArgs.Empty})
+        Dim f As BeTaClassLibrary01.BeTaDatenEingabe02 = MdiKindOeffnen(Hauptfenster, New BeTaClassLibrary01.BeTaDatenEingabe02)
+        Aktivieren(f)
         Dim Scannen = Sub(strCode As String)
                           f.txtBarcode.Text = strCode
                           Application.DoEvents()
                       End Sub
 
-        Warten(Function() f.DatenauswahlPersonal.AnzahlDaten = 1)
+        Assert.True(Warten(Function() f.DatenauswahlPersonal.AnzahlDaten = 1, 5))
         Assert.Equal({1002, 1}, {f.DatenauswahlPersonal(1).Key, f.DatenauswahlPersonal.AnzahlDaten})
         Assert.True(f.DatenauswahlPersonal.Gesperrt)
         Scannen("200003")
@@ -292,12 +245,12 @@ Public Class RfidTests
         Assert.Equal(1, f.DatenauswahlTaetigkeiten.AnzahlDaten)
 
         Auflegen(ChipUnbekannt)
-        Warten(Function() f.DatenauswahlPersonal.AnzahlDaten = 0)
+        Assert.True(Warten(Function() f.DatenauswahlPersonal.AnzahlDaten = 0, 5))
         Assert.Equal(0, f.DatenauswahlTaetigkeiten.AnzahlDaten)
         Assert.True(f.DatenauswahlPersonal.Gesperrt)
 
         Auflegen(ChipAdmin)
-        Warten(Function() f.DatenauswahlPersonal.AnzahlDaten = 1)
+        Assert.True(Warten(Function() f.DatenauswahlPersonal.AnzahlDaten = 1, 5))
         Assert.Equal(1001, f.DatenauswahlPersonal(1).Key)
         Assert.False(f.DatenauswahlPersonal.Gesperrt)
         Scannen("200003")
@@ -319,18 +272,18 @@ Public Class RfidTests
         Dim ChipAdmin As String = Chip(&H11, IDAdmin)
         Dim ChipHuber As String = Chip(&H22, IDHuber)
         Auflegen(ChipAdmin)
-        Dim f As BeTaClassLibrary01.BeTaDatenKorrektur01 = Oeffnen(New BeTaClassLibrary01.BeTaDatenKorrektur01 With {.Modus = 0})
+        Dim f As BeTaClassLibrary01.BeTaDatenKorrektur01 = MdiKindOeffnen(Hauptfenster, New BeTaClassLibrary01.BeTaDatenKorrektur01 With {.Modus = 0})
         Dim Abdeckung As Panel = Privat(Of Panel)(f, "panAbdeckung")
         Assert.True(Abdeckung.Visible)
-        Warten(Function() Not Abdeckung.Visible)
+        Assert.True(Warten(Function() Not Abdeckung.Visible, 5))
         f.Close()
 
         Auflegen(ChipHuber)
         For Each strPasswort As String In {"geheim", "falsch"}
-            f = Oeffnen(New BeTaClassLibrary01.BeTaDatenKorrektur01 With {.Modus = 0})
+            f = MdiKindOeffnen(Hauptfenster, New BeTaClassLibrary01.BeTaDatenKorrektur01 With {.Modus = 0})
             Abdeckung = Privat(Of Panel)(f, "panAbdeckung")
             Dim cboAdmins As ComboBox = Privat(Of ComboBox)(f, "cboAdmins")
-            Warten(Function() cboAdmins.Items.Count = 2)
+            Assert.True(Warten(Function() cboAdmins.Items.Count = 2, 5))
             Assert.True(Abdeckung.Visible)
             Assert.Equal("Anna Admin", cboAdmins.Items(1).ToString())
             cboAdmins.SelectedIndex = 1

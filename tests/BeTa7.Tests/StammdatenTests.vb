@@ -31,17 +31,11 @@ Public Class StammdatenTests
     Public Sub New()
         Verbindung = NeuerTestBetrieb(TestDB)
         Verbindung.SQLCommand("INSERT INTO units (UnitID,UnitName,UnitKuerzel) VALUES (1001,'Kilogramm','kg')")
-        Hauptfenster = New Form With {.IsMdiContainer = True, .Width = 1200, .Height = 800}
-        Hauptfenster.Show()
-        Application.DoEvents()
+        Hauptfenster = NeuesHauptfenster()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As Form In Hauptfenster.MdiChildren
-            f.Close()
-        Next
-        Hauptfenster.Close()
-        Application.DoEvents()
+        HauptfensterSchliessen(Hauptfenster)
         If PelriRio.mdlVariablen.blnDBVerbindungOK Then PelriRio.mdlDBAbfragen.DB_Schliessen()
         Verbindung.DBSchliessen()
         TestBetriebLoeschen(TestDB)
@@ -49,14 +43,7 @@ Public Class StammdatenTests
 
     ''' <summary>Öffnet die Stammdatenverwaltung wie frmZentral (DatenbankVerbindungenHerstellen, StammdatenverwaltungToolStripMenuItem_Click).</summary>
     Private Sub Oeffnen()
-        Dim Uebergabe As New clsBeTa_CL03_DatenUebergabe
-        Uebergabe.DBArt = 1
-        Uebergabe.Server = DBServer
-        Uebergabe.Port = CStr(DBPort)
-        Uebergabe.User = DBUser
-        Uebergabe.Passwort = DBPasswort
-        Uebergabe.Datenbank = TestDB
-        Uebergabe.ProdisModus = False
+        VerbindungsdatenUebergeben(New clsBeTa_CL03_DatenUebergabe, TestDB)
         Stammdaten = New BeTaStammdaten
         Bedienen(Sub()
                      With Stammdaten
@@ -82,14 +69,8 @@ Public Class StammdatenTests
         Return If(Gefunden.Length > 0, Gefunden(0), Nothing)
     End Function
 
-    Private Function Zeilen(strSQL As String) As DataTable
-        Dim dt As New DataTable
-        Assert.True(Verbindung.SQLSelect(strSQL, dt), strSQL)
-        Return dt
-    End Function
-
     Private Function Wert(strSQL As String) As Object
-        Return Zeilen(strSQL).Rows(0)(0)
+        Return Zeilen(Verbindung, strSQL).Rows(0)(0)
     End Function
 
     ''' <summary>
@@ -105,7 +86,7 @@ Public Class StammdatenTests
                                    If erledigt.Contains(f) OrElse Not f.Visible OrElse Not f.Modal Then Continue For
                                    erledigt.Add(f)
                                    If f.GetType().Name = "MessageBoxForm" Then
-                                       Meldungen.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                                       Meldungen.Add(Meldungstext(f))
                                        f.DialogResult = antwort
                                    ElseIf bediener IsNot Nothing Then
                                        ' als eigene Nachricht, damit der Timer weiterläuft, während bediener in einer modalen Schleife steht
@@ -155,10 +136,6 @@ Public Class StammdatenTests
         Return CType(f.Controls.Find(strName, True)(0), T)
     End Function
 
-    Private Function Privat(Of T)(obj As Object, strName As String) As T
-        Return CType(obj.GetType().GetField(strName, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(obj), T)
-    End Function
-
     ''' <summary>Ruft eine geschützte On...-Methode eines Steuerelements auf (Maus- und Fokus-Ereignisse).</summary>
     Private Sub Ausloesen(ctl As Control, strMethode As String, e As EventArgs)
         Dim Methode As MethodInfo = Nothing
@@ -168,15 +145,6 @@ Public Class StammdatenTests
             Typ = Typ.BaseType
         Loop
         Methode.Invoke(ctl, {e})
-    End Sub
-
-    ''' <summary>Wartet, bis Bedingung erfüllt ist (höchstens Sekunden), und lässt die Oberfläche laufen.</summary>
-    Private Sub Warten(Bedingung As Func(Of Boolean), Optional Sekunden As Integer = 15)
-        Dim Ende As Date = Now.AddSeconds(Sekunden)
-        Do Until Bedingung() OrElse Now > Ende
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
     End Sub
 
     ''' <summary>Das Feld strSpalte in der Zeile einer Liste (frmEditStandortverteilung, frmEditVE), in der ein Feld strText zeigt ("" = die Zeile).</summary>
@@ -219,7 +187,7 @@ Public Class StammdatenTests
                                                              Eintippen(f.txtGruppenName, "Obergruppe")
                                                              f.cmdOK.PerformClick()
                                                          End Sub)
-            Dim g As DataRow = Zeilen("SELECT * FROM " & Tabelle(k) & " WHERE " & NamensSpalte(k) & " = 'Obergruppe'").Rows(0)
+            Dim g As DataRow = Zeilen(Verbindung, "SELECT * FROM " & Tabelle(k) & " WHERE " & NamensSpalte(k) & " = 'Obergruppe'").Rows(0)
             Dim intGruppe As Integer = CInt(g(Schluessel(k)))
             Assert.Equal(1001, intGruppe)
             Assert.Equal({1, 1000, 1}, {CInt(g("Gliederungspunkt")), CInt(g("UeberID")), CInt(g("Aktuell"))})
@@ -235,7 +203,7 @@ Public Class StammdatenTests
                                                                     If kat = 1 Then Eintippen(f.txtPersonalVorname, "Anna")
                                                                     f.cmdOK.PerformClick()
                                                                 End Sub)
-            Dim e As DataRow = Zeilen("SELECT * FROM " & Tabelle(k) & " WHERE " & Schluessel(k) & " = 1002").Rows(0)
+            Dim e As DataRow = Zeilen(Verbindung, "SELECT * FROM " & Tabelle(k) & " WHERE " & Schluessel(k) & " = 1002").Rows(0)
             Assert.Equal({0, intGruppe}, {CInt(e("Gliederungspunkt")), CInt(e("UeberID"))})
             Assert.Equal(If(k = 1, "tomatean", "tomate"), e("Kuerzel"))
             Assert.Equal(CInt(g("Barcode")) + 1, intVorschlag)
@@ -266,7 +234,7 @@ Public Class StammdatenTests
                                                                   End Select
                                                                   f.cmdOK.PerformClick()
                                                               End Sub)
-            e = Zeilen("SELECT * FROM " & Tabelle(k) & " WHERE " & Schluessel(k) & " = 1002").Rows(0)
+            e = Zeilen(Verbindung, "SELECT * FROM " & Tabelle(k) & " WHERE " & Schluessel(k) & " = 1002").Rows(0)
             Assert.Equal({"Gurkenhaus", "gh", "Süd'seite"}, {e(NamensSpalte(k)).ToString(), e("Kuerzel").ToString(), e("Bemerkungen").ToString()})
             Assert.Equal({intVorschlag + 50, 0}, {CInt(e("Barcode")), CInt(e("Aktuell"))})
             Select Case k
@@ -413,7 +381,7 @@ Public Class StammdatenTests
                End Sub,
                Sub(d)
                    Dim sv As frmEditStandortverteilung = CType(d, frmEditStandortverteilung)
-                   Begrenzt = Zeilen("SELECT * FROM kulturstandorte WHERE StandortID = 1002").Rows(0)
+                   Begrenzt = Zeilen(Verbindung, "SELECT * FROM kulturstandorte WHERE StandortID = 1002").Rows(0)
                    KnotenKlicken(sv.DatenStandorte, "E1001")
                    Klicken(Zelle(sv.panScrollAnzeige, "Haus 1", "lblFlaeche"))
                    sv.txtEdit.Text = CStr(12.5)
@@ -426,7 +394,7 @@ Public Class StammdatenTests
                    sv.cmdSchliessen.PerformClick()
                End Sub)
         Assert.Equal({New Date(2026, 1, 1), New Date(2026, 12, 31)}, {CDate(Begrenzt("Beginn")), CDate(Begrenzt("Ende"))})
-        Dim dt As DataTable = Zeilen("SELECT * FROM kulturstandorte")
+        Dim dt As DataTable = Zeilen(Verbindung, "SELECT * FROM kulturstandorte")
         Assert.Equal(1, dt.Rows.Count)
         Assert.Equal({1001, 1001}, {CInt(dt.Rows(0)("KulturID")), CInt(dt.Rows(0)("StandortID"))})
         Assert.Equal(12.5, CDbl(dt.Rows(0)("Flaeche")))
@@ -468,7 +436,7 @@ Public Class StammdatenTests
                    ve.cmdEintragLoeschen.PerformClick()
                    ve.cmdSchliessen.PerformClick()
                End Sub)
-        Dim dt As DataTable = Zeilen("SELECT * FROM units ORDER BY UnitID")
+        Dim dt As DataTable = Zeilen(Verbindung, "SELECT * FROM units ORDER BY UnitID")
         Assert.Equal({1000, 1002}, dt.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("UnitID"))).ToArray())
         Assert.Equal({"Sack", "sk"}, {dt.Rows(1)("UnitName").ToString(), dt.Rows(1)("UnitKuerzel").ToString()})
         Assert.Equal(1000, CInt(Wert("SELECT UnitID FROM material WHERE MaterialID = 1001")))
@@ -496,7 +464,7 @@ Public Class StammdatenTests
             Oeffnen()
             Dim Abdeckung As Panel = Privat(Of Panel)(Stammdaten, "panAbdeckung")
             Assert.True(Abdeckung.Visible)
-            Warten(Function() Not Abdeckung.Visible)
+            Warten(Function() Not Abdeckung.Visible, 15)
             Assert.False(Abdeckung.Visible)
             Stammdaten.Close()
 
@@ -505,7 +473,7 @@ Public Class StammdatenTests
                 Oeffnen()
                 Abdeckung = Privat(Of Panel)(Stammdaten, "panAbdeckung")
                 Dim cboAdmins As ComboBox = Privat(Of ComboBox)(Stammdaten, "_cboAdmins")
-                Warten(Function() cboAdmins.Items.Count > 0)
+                Warten(Function() cboAdmins.Items.Count > 0, 15)
                 Assert.Equal(2, cboAdmins.Items.Count)
                 Assert.True(Abdeckung.Visible)
                 cboAdmins.SelectedIndex = 1
