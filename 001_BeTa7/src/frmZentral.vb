@@ -959,6 +959,7 @@ Public Class frmZentral
         End Select
         BetriebsInfos = New frmBetriebsInfos
         BetriebsInfos.ShowDialog()
+        DatenbankVerbindungenHerstellen()
     End Sub
 
     Private Sub StatistikTätigkeitenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles StatistikTätigkeitenToolStripMenuItem.Click

@@ -222,7 +222,7 @@ Public Class clsBeTaRegistry
             End Using
 
             Using Zweig As RegistryKey = Registry.CurrentUser.OpenSubKey(strRegPfad & "\Eingabe", False)
-                e.LetztesDatum = DatumLesen(Zweig, "LetztesDatum", e.LetztesDatum)
+                e.LetztesDatum = DatumLesen(Zweig, "LetztesDatum", Today)
             End Using
 
             Using Zweig As RegistryKey = Registry.CurrentUser.OpenSubKey(strRegPfad & "\Korrektur", False)

@@ -108,8 +108,8 @@ Public Class BeTaDatenEingabe01
                 datDatum = mocDatum.SelectionRange.Start
             Else
                 ' In touchscreen mode the date is rebuilt from the three combo texts, joined as
-                ' day.month.year, and parsed by CDate2.
-                datDatum = Zusatzfunktionen.CDate2(cboDatumTag.Text & "." & cboDatumMonat.Text & "." & cboDatumJahr.Text)
+                ' year-month-day (the same in every culture), and parsed by CDate2.
+                datDatum = Zusatzfunktionen.CDate2(cboDatumJahr.Text & "-" & cboDatumMonat.Text & "-" & cboDatumTag.Text)
             End If
 
             Einstellungen.LetztesDatum = datDatum
@@ -1565,7 +1565,7 @@ Public Class BeTaDatenEingabe01
         If Not blnTouchscreenModus Then
             Eingabedaten.Datum = mocDatum.SelectionRange.Start
         Else
-            Eingabedaten.Datum = Zusatzfunktionen.CDate2(cboDatumTag.Text & "." & cboDatumMonat.Text & "." & cboDatumJahr.Text)
+            Eingabedaten.Datum = Zusatzfunktionen.CDate2(cboDatumJahr.Text & "-" & cboDatumMonat.Text & "-" & cboDatumTag.Text)
         End If
 
         ' Decimal hours: 2 hours and 30 minutes give 2 + 30/60 = 2.5.
@@ -1725,7 +1725,7 @@ Public Class BeTaDatenEingabe01
     Private Sub KulturenUndStandorteNachDatum()
         Dim dtDaten As New DataTable
 
-        datAnzeigeDatum = If(blnTouchscreenModus, Zusatzfunktionen.CDate2(cboDatumTag.Text & "." & cboDatumMonat.Text & "." & cboDatumJahr.Text), mocDatum.SelectionStart)
+        datAnzeigeDatum = If(blnTouchscreenModus, Zusatzfunktionen.CDate2(cboDatumJahr.Text & "-" & cboDatumMonat.Text & "-" & cboDatumTag.Text), mocDatum.SelectionStart)
         DatenSammelnKulturen(dtDaten, datAnzeigeDatum, False)
         DatenKulturen.DatenTabelle = dtDaten
 

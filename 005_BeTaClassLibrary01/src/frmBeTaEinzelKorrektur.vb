@@ -201,6 +201,29 @@ Public Class frmBeTaEinzelKorrektur
 
             Case "MaterialName"
 
+                cboDaten.Visible = True
+                cboDaten.Items.Clear()
+                DatenSammelnMaterial(dtAnzeige)
+                strSuche = "Gliederungspunkt = False"
+                strSortierung = "MaterialName ASC"
+                Try
+                    drErgebnis = dtAnzeige.Select(strSuche, strSortierung)
+                Catch exp As Exception
+                    Exit Sub
+                End Try
+                intAnzahl = drErgebnis.GetUpperBound(0) + 1
+                If intAnzahl = 0 Then Exit Sub
+
+                For i = 0 To intAnzahl - 1
+                    strName = Zusatzfunktionen.AuslesenRows(drErgebnis, i, "MaterialName")
+                    intID = Zusatzfunktionen.CInt2(Zusatzfunktionen.AuslesenRows(drErgebnis, i, "MaterialID"))
+                    If strText = strName Then
+                        intStandard = i
+                    End If
+                    cboDaten.Items.Add(New MyCboItem(strName, intID, ""))
+                Next
+                cboDaten.SelectedIndex = intStandard
+
             Case "Bemerkung"
 
                 Me.Height = 264
@@ -277,7 +300,7 @@ Public Class frmBeTaEinzelKorrektur
                         DatenKorrektur01a.btbAnzeige.ZellenText(intZeile, intSpalte) = txtZeitdauer.Text
                     End If
                 Case 3
-                    strSQL = "Update taetigkeiten Set " & strFeldname & " = '" & Zusatzfunktionen.MySQLDateByText(txtDatum.Text) & "' Where TaetigkeitenID = " & intID
+                    strSQL = "Update taetigkeiten Set " & strFeldname & " = '" & Zusatzfunktionen.MySQLDate(Zusatzfunktionen.CDate2(txtDatum.Text)) & "' Where TaetigkeitenID = " & intID
                     DB_Connection.SQLCommand(strSQL)
                     DatenKorrektur01a.btbAnzeige.ZellenText(intZeile, intSpalte) = txtDatum.Text
                 Case 4

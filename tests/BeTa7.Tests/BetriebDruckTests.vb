@@ -220,6 +220,10 @@ Public Class BetriebDruckTests
                      b.cmdOK.PerformClick()
                  End Sub)
         Assert.Equal("T Infos O'Neu", Wert("t_infos", "Select strNameBetrieb from system Where ID = 0"))
+        ' Titel und Name im Programm folgen, ein zweites OK schreibt nicht den alten Namen zurück
+        Assert.Equal("BeTa7 - T Infos O'Neu", Zentralform.Text)
+        Bedienen(Sub() Zentralform.BetriebsinformationenToolStripMenuItem.PerformClick(), DialogResult.OK, Sub(f) CType(f, frmBetriebsInfos).cmdOK.PerformClick())
+        Assert.Equal("T Infos O'Neu", Wert("t_infos", "Select strNameBetrieb from system Where ID = 0"))
     End Sub
 
     <Fact>

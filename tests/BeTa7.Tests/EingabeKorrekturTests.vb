@@ -136,7 +136,8 @@ Public Class EingabeKorrekturTests
     <Fact>
     Public Sub EingabeMitTouchscreen_SpeichertSofortMitDatumAusDenFeldern()
         Dim Kultur As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        ' eine Kultur, deren kurzes Datum Monat/Tag/Jahr liest
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
         Try
             Dim f As BeTaDatenEingabe01 = Oeffnen(New BeTaDatenEingabe01 With {.TouchscreenModus = True})
             Assert.True(f.panDatumTouch.Visible)
@@ -170,6 +171,29 @@ Public Class EingabeKorrekturTests
             Assert.Equal(1000, CInt(r("MaterialID")))
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = Kultur
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Letztes Datum verwenden ohne gespeichertes Datum: beide Eingabefenster öffnen mit heute.
+    ''' </summary>
+    <Fact>
+    Public Sub LetztesDatumOhneGespeichertesDatum_OeffnetMitHeute()
+        Const strRegPfad As String = "Software\VALLELIN\BeTa7"
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(strRegPfad & "\Eingabe", False)
+        Microsoft.Win32.Registry.SetValue("HKEY_CURRENT_USER\" & strRegPfad & "\Einstellungen", "VerwendeLetztesDatum", "True")
+        Try
+            Dim f As BeTaDatenEingabe01 = Oeffnen(New BeTaDatenEingabe01)
+            Assert.Equal(Today, f.mocDatum.SelectionStart)
+            f.Close()
+            Dim b As BeTaDatenEingabe02 = Oeffnen(New BeTaDatenEingabe02)
+            Assert.Equal(Today, b.mocDatum.SelectionStart)
+            b.Close()
+        Finally
+            Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(strRegPfad & "\Eingabe", False)
+            Using Zweig = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(strRegPfad & "\Einstellungen", True)
+                Zweig.DeleteValue("VerwendeLetztesDatum", False)
+            End Using
         End Try
     End Sub
 
@@ -412,24 +436,33 @@ Public Class EingabeKorrekturTests
     End Sub
 
     ''' <summary>
-    ''' Job 5: einzelne Zellen über frmBeTaEinzelKorrektur ändern (Person aus der Liste, Datum und
-    ''' Zeitdauer als Text); die Änderung steht in der Datenbank und in der Tabelle.
+    ''' Job 5: einzelne Zellen über frmBeTaEinzelKorrektur ändern (Person und Material aus der Liste,
+    ''' Datum und Zeitdauer als Text); die Änderung steht in der Datenbank und in der Tabelle.
     ''' </summary>
     <Fact>
     Public Sub Korrektur_EinzelneZellenAendern()
-        Dim k As BetaDatenKorrektur01a = KorrekturOeffnen()
-        Dim t As Global.Tabelle.Tabelle = k.btbAnzeige
-        Dim intID As Integer = t.ZeilenID(1)
+        Dim Kultur As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Try
+            Dim k As BetaDatenKorrektur01a = KorrekturOeffnen()
+            Dim t As Global.Tabelle.Tabelle = k.btbAnzeige
+            Dim intID As Integer = t.ZeilenID(1)
 
-        ZelleAendern(t, 1, Sub(d) d.cboDaten.SelectedIndex = d.cboDaten.FindStringExact("Paul Huber"))
-        ZelleAendern(t, 6, Sub(d) d.txtDatum.Text = "10.03.2026")
-        ZelleAendern(t, 8, Sub(d) d.txtZeitdauer.Text = "0,75")
+            ZelleAendern(t, 1, Sub(d) d.cboDaten.SelectedIndex = d.cboDaten.FindStringExact("Paul Huber"))
+            ZelleAendern(t, 5, Sub(d) d.cboDaten.SelectedIndex = d.cboDaten.FindStringExact("Kalk"))
+            ' das Datum so, wie der Kalender des Dialogs es schreibt
+            ZelleAendern(t, 6, Sub(d) d.txtDatum.Text = Format(New Date(2026, 3, 10), "Short Date"))
+            ZelleAendern(t, 8, Sub(d) d.txtZeitdauer.Text = "0,75")
 
-        Dim r As DataRow = Zeilen(Verbindung, "SELECT PersonalID,Datum,Zeitdauer FROM taetigkeiten WHERE TaetigkeitenID = " & intID).Rows(0)
-        Assert.Equal(1002, CInt(r("PersonalID")))
-        Assert.Equal(New Date(2026, 3, 10), CDate(r("Datum")))
-        Assert.Equal(0.75, CDbl(r("Zeitdauer")), 3)
-        Assert.Equal("Paul Huber", t.ZellenText(1, 1))
+            Dim r As DataRow = Zeilen(Verbindung, "SELECT PersonalID,MaterialID,Datum,Zeitdauer FROM taetigkeiten WHERE TaetigkeitenID = " & intID).Rows(0)
+            Assert.Equal(1002, CInt(r("PersonalID")))
+            Assert.Equal(1002, CInt(r("MaterialID")))
+            Assert.Equal(New Date(2026, 3, 10), CDate(r("Datum")))
+            Assert.Equal(0.75, CDbl(r("Zeitdauer")), 3)
+            Assert.Equal({"Paul Huber", "Kalk"}, {t.ZellenText(1, 1), t.ZellenText(1, 5)})
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Kultur
+        End Try
     End Sub
 
     ''' <summary>Job 5: Übergabe der Liste an Excel (Platzhalter schreibt die Zellen in eine Textdatei).</summary>
