@@ -357,6 +357,37 @@ Public Class ProgrammTests
         End If
     End Sub
 
+    ''' <summary>
+    ''' Sprache Deutsch, English, Español: das Hauptmenü und je ein Text aus TexteAllgemein jedes Teils
+    ''' kommen in dieser Sprache (Satellitenassemblys en/ und es/).
+    ''' </summary>
+    <Fact>
+    Public Sub Sprache_zeigt_Menues_und_Texte_aller_Teile_in_dieser_Sprache()
+        Dim Kultur As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim UIKultur As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentUICulture
+        Dim Erwartet As New Dictionary(Of Integer, String()) From {
+            {1, {"&Programm", "&Fenster", "&Auswertungen", "&Einstellungen", "&Hilfe", "Seite", "Standorte", "Ende", "Es besteht keine Verbindung zur Datenbank.", "Anmelden", "Bitte warten ...", "Bemerkungen"}},
+            {2, {"&Program", "&Window", "&Evaluations", "&Settings", "&Help", "Page", "Locations", "End", "There is no connection to the database.", "Log in", "Please wait ...", "Remarks"}},
+            {3, {"&Programa", "&Ventana", "&Evaluaciones", "&Configuración", "&Ayuda", "Página", "Ubicaciones", "Fin", "No hay conexión con la base de datos.", "Iniciar sesión", "Espere, por favor ...", "Observaciones"}}}
+        DBEinstellungen("")
+        Try
+            For Each Sprache In Erwartet
+                Registry.CurrentUser.CreateSubKey(strRegPfad & "\Einstellungen").SetValue("Sprache", CStr(Sprache.Key))
+                ProgrammStarten()
+                Dim Gezeigt As IEnumerable(Of String) = Zentralform.MenuStrip1.Items.Cast(Of ToolStripItem).Select(Function(i) i.Text).Concat(
+                    {Texte.strDruckenSeite, BrateLor.My.Resources.TexteAllgemein.StandorteName, PelriRio.My.Resources.TexteAllgemein.strEnde,
+                     BeTa7_DB_Connector.My.Resources.TexteAllgemein.strHinweisKeineDBVerbindung, BeTaClassLibrary01.My.Resources.TexteAllgemein.butAdminLogIn,
+                     Tabelle.My.Resources.TexteAllgemein.strBitteWarten, BeTa_ClassLibrary02.My.Resources.TexteAllgemein.BemerkungenName})
+                Assert.Equal(Sprache.Value, Gezeigt.ToArray())
+                Bedienen(Sub() Zentralform.Close(), DialogResult.OK)
+                DB_Schliessen()
+            Next
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Kultur
+            Threading.Thread.CurrentThread.CurrentUICulture = UIKultur
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Infos_zeigt_die_Version_und_Hilfe_Updates_nennen_ihre_Adresse()
         DBEinstellungen("")
