@@ -193,7 +193,7 @@ Public Class clsBeTaRegistry
 #Region "Registry lesen"
     ''' <summary>
     ''' Liest alle Einstellungen in ein neues clsBeTaEinstellungen; wo nichts gespeichert ist,
-    ''' bleibt dessen Standardwert. blnDemo = True: Demoversion, der Demomodus gilt unabhängig vom
+    ''' bleibt dessen Standardwert, ein Datum wird heute. blnDemo = True: Demoversion, der Demomodus gilt unabhängig vom
     ''' gespeicherten Wert.
     ''' </summary>
     Public Sub RegLesen(ByVal blnDemo As Boolean)
@@ -226,13 +226,13 @@ Public Class clsBeTaRegistry
             End Using
 
             Using Zweig As RegistryKey = Registry.CurrentUser.OpenSubKey(strRegPfad & "\Korrektur", False)
-                e.KorrekturDatumAnfang = DatumLesen(Zweig, "KorrekturDatumAnfang", e.KorrekturDatumAnfang)
-                e.KorrekturDatumEnde = DatumLesen(Zweig, "KorrekturDatumEnde", e.KorrekturDatumEnde)
+                e.KorrekturDatumAnfang = DatumLesen(Zweig, "KorrekturDatumAnfang", Today)
+                e.KorrekturDatumEnde = DatumLesen(Zweig, "KorrekturDatumEnde", Today)
             End Using
 
             Using Zweig As RegistryKey = Registry.CurrentUser.OpenSubKey(strRegPfad & "\Auswertung", False)
-                e.AuswertungDatumAnfang = DatumLesen(Zweig, "AuswertungDatumAnfang", e.AuswertungDatumAnfang)
-                e.AuswertungDatumEnde = DatumLesen(Zweig, "AuswertungDatumEnde", e.AuswertungDatumEnde)
+                e.AuswertungDatumAnfang = DatumLesen(Zweig, "AuswertungDatumAnfang", Today)
+                e.AuswertungDatumEnde = DatumLesen(Zweig, "AuswertungDatumEnde", Today)
                 e.AuswertungSTKategorieZeile = Zusatzfunktionen.CInt2(Wert(Zweig, "AuswertungSTKategorieZeile", CStr(e.AuswertungSTKategorieZeile)))
                 e.AuswertungSTKategorieSpalte = Zusatzfunktionen.CInt2(Wert(Zweig, "AuswertungSTKategorieSpalte", CStr(e.AuswertungSTKategorieSpalte)))
                 For i As Integer = 1 To 8

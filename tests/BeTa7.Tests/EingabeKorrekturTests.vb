@@ -175,12 +175,14 @@ Public Class EingabeKorrekturTests
     End Sub
 
     ''' <summary>
-    ''' Letztes Datum verwenden ohne gespeichertes Datum: beide Eingabefenster öffnen mit heute.
+    ''' Letztes Datum verwenden ohne gespeichertes Datum: beide Eingabefenster und die Korrektur
+    ''' öffnen mit heute.
     ''' </summary>
     <Fact>
     Public Sub LetztesDatumOhneGespeichertesDatum_OeffnetMitHeute()
         Const strRegPfad As String = "Software\VALLELIN\BeTa7"
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(strRegPfad & "\Eingabe", False)
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(strRegPfad & "\Korrektur", False)
         Microsoft.Win32.Registry.SetValue("HKEY_CURRENT_USER\" & strRegPfad & "\Einstellungen", "VerwendeLetztesDatum", "True")
         Try
             Dim f As BeTaDatenEingabe01 = Oeffnen(New BeTaDatenEingabe01)
@@ -189,8 +191,12 @@ Public Class EingabeKorrekturTests
             Dim b As BeTaDatenEingabe02 = Oeffnen(New BeTaDatenEingabe02)
             Assert.Equal(Today, b.mocDatum.SelectionStart)
             b.Close()
+            Dim k As BeTaDatenKorrektur01 = Oeffnen(New BeTaDatenKorrektur01 With {.Modus = 0})
+            Assert.Equal({Today, Today}, {CDate(k.txtZRAnfang.Text), CDate(k.txtZREnde.Text)})
+            k.Close()
         Finally
             Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(strRegPfad & "\Eingabe", False)
+            Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(strRegPfad & "\Korrektur", False)
             Using Zweig = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(strRegPfad & "\Einstellungen", True)
                 Zweig.DeleteValue("VerwendeLetztesDatum", False)
             End Using
