@@ -133,13 +133,14 @@ Public Class frmBeTaEinzelKorrektur
                 Next
                 cboDaten.SelectedIndex = intStandard
 
-            Case "Standortname"
+            Case "Standortname", "MaterialName"
 
+                ' Locations and materials fill the same list; the name column is strDBDatenfeld itself.
                 cboDaten.Visible = True
                 cboDaten.Items.Clear()
-                DatenSammelnStandorte(dtAnzeige)
+                If strDBDatenfeld = "Standortname" Then DatenSammelnStandorte(dtAnzeige) Else DatenSammelnMaterial(dtAnzeige)
                 strSuche = "Gliederungspunkt = False"
-                strSortierung = "Standortname ASC"
+                strSortierung = strDBDatenfeld & " ASC"
                 Try
                     drErgebnis = dtAnzeige.Select(strSuche, strSortierung)
                 Catch exp As Exception
@@ -149,8 +150,8 @@ Public Class frmBeTaEinzelKorrektur
                 If intAnzahl = 0 Then Exit Sub
 
                 For i = 0 To intAnzahl - 1
-                    strName = Zusatzfunktionen.AuslesenRows(drErgebnis, i, "Standortname")
-                    intID = Zusatzfunktionen.CInt2(Zusatzfunktionen.AuslesenRows(drErgebnis, i, "StandortID"))
+                    strName = Zusatzfunktionen.AuslesenRows(drErgebnis, i, strDBDatenfeld)
+                    intID = Zusatzfunktionen.CInt2(Zusatzfunktionen.AuslesenRows(drErgebnis, i, If(strDBDatenfeld = "Standortname", "StandortID", "MaterialID")))
                     If strText = strName Then
                         intStandard = i
                     End If
@@ -198,31 +199,6 @@ Public Class frmBeTaEinzelKorrektur
                 txtZeitdauer.Visible = True
                 txtZeitdauer.Text = strText
                 txtZeitdauer.Focus()
-
-            Case "MaterialName"
-
-                cboDaten.Visible = True
-                cboDaten.Items.Clear()
-                DatenSammelnMaterial(dtAnzeige)
-                strSuche = "Gliederungspunkt = False"
-                strSortierung = "MaterialName ASC"
-                Try
-                    drErgebnis = dtAnzeige.Select(strSuche, strSortierung)
-                Catch exp As Exception
-                    Exit Sub
-                End Try
-                intAnzahl = drErgebnis.GetUpperBound(0) + 1
-                If intAnzahl = 0 Then Exit Sub
-
-                For i = 0 To intAnzahl - 1
-                    strName = Zusatzfunktionen.AuslesenRows(drErgebnis, i, "MaterialName")
-                    intID = Zusatzfunktionen.CInt2(Zusatzfunktionen.AuslesenRows(drErgebnis, i, "MaterialID"))
-                    If strText = strName Then
-                        intStandard = i
-                    End If
-                    cboDaten.Items.Add(New MyCboItem(strName, intID, ""))
-                Next
-                cboDaten.SelectedIndex = intStandard
 
             Case "Bemerkung"
 
