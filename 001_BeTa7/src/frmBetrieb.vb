@@ -171,6 +171,10 @@ Public Class frmBetrieb
         Close()
     End Sub
 
+    Private Sub frmBetrieb_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        DB_Schliessen()
+    End Sub
+
     Private Sub EingabenDeaktivieren()
         txtBetriebsname.Enabled = False
         txtMySQLServerAdresse.Enabled = False
