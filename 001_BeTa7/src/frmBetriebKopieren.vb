@@ -140,6 +140,12 @@ Public Class frmBetriebKopieren
         DB_Connection1.DBSchliessen()
     End Sub
 
+    Private Sub frmBetriebKopieren_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        If blnDBVerbindung1OK = True Then
+            DB_Schliessen()
+        End If
+    End Sub
+
     Private Sub cmdKopieren_Click(sender As System.Object, e As System.EventArgs) Handles cmdKopieren.Click
         Me.Cursor = Cursors.WaitCursor
         panWarten.Visible = True
