@@ -98,6 +98,7 @@ Public Class frmBetriebsInfos
 
         DB_VerbindungsAufbau()
         strErgebnis = DB_Connection1.SQLCommand2("show databases")
+        DB_Schliessen()
 
         If strErgebnis = "" Then
             Exit Function
@@ -149,15 +150,19 @@ Public Class frmBetriebsInfos
     End Sub
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
-        ' A name of only spaces passes this check and is stored as an empty string after Trim.
-        If txtBetriebsname.Text <> "" Then
+        ' A name of only spaces is treated like an empty name and is not stored.
+        If Trim(txtBetriebsname.Text) <> "" Then
             Try
                 ' Backslashes and single quotes are doubled to fit inside the MySQL string
                 ' literal.
                 Dim strSQL As String = "Update system Set strNameBetrieb = '" & Trim(txtBetriebsname.Text).Replace("\", "\\").Replace("'", "''") & "' Where ID = 0"
-                DB_Connection.SQLCommand(strSQL)
+                If DB_Connection.SQLCommand(strSQL) = False Then
+                    MsgBox(My.Resources.TexteAllgemein.HinweisKeineServerVerbindung, MsgBoxStyle.Exclamation, "BeTa7")
+                    Exit Sub
+                End If
             Catch ex As Exception
-
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, "BeTa7")
+                Exit Sub
             End Try
         End If
 
