@@ -277,7 +277,7 @@ Partial Public Class frmEinstellungen
 
         'Wenn Daten mit der Datenbankverbindung zusammenhängen
         If blnHinweisDBNeuLaden = True Then
-            MsgBoxHinweis = MsgBox(My.Resources.TexteAllgemein.strMeldungDBAenderung, Microsoft.VisualBasic.MsgBoxStyle.OkCancel Or Microsoft.VisualBasic.MsgBoxStyle.Critical Or Microsoft.VisualBasic.MsgBoxStyle.Question)
+            MsgBoxHinweis = MsgBox(My.Resources.TexteAllgemein.strMeldungDBAenderung, Microsoft.VisualBasic.MsgBoxStyle.OkCancel Or Microsoft.VisualBasic.MsgBoxStyle.Question)
             If MsgBoxHinweis = MsgBoxResult.Cancel Then Exit Sub
         Else
             ' Changed labels only produce a note, and only while DatenEingabeDD is open. Saving
