@@ -179,7 +179,7 @@ Partial Public Class frmEinstellungen
                 If zwDBVerbindung.DBLaden(False) = True Then
                     Dim strPasswortSQL As String = txtPasswortNeu.Text.Replace("\", "\\").Replace("'", "''")
                     DB_PasswortAendern = zwDBVerbindung.SQLCommand("SET PASSWORD = PASSWORD('" & strPasswortSQL & "')")
-                    txtMySQLPasswort.Text = txtPasswortNeu.Text
+                    If DB_PasswortAendern = True Then txtMySQLPasswort.Text = txtPasswortNeu.Text
                     zwDBVerbindung.DBSchliessen()
                 End If
             Case 2
@@ -253,8 +253,8 @@ Partial Public Class frmEinstellungen
     End Sub
 
     Private Sub AdminAbfrage()
-        Dim fntArialFett12 As New Font("Arial", 12, FontStyle.Bold)
-        Dim fntArialFett9 As New Font("Arial", 9, FontStyle.Bold)
+        Static fntArialFett12 As New Font("Arial", 12, FontStyle.Bold)
+        Static fntArialFett9 As New Font("Arial", 9, FontStyle.Bold)
         Dim intTop As Integer = 40
         panAbdeckung.Controls.Add(lblHinweisUeberschrift)
         panAbdeckung.Controls.Add(lblHinweis)
