@@ -1046,6 +1046,7 @@ Public Class frmZentral
         Dim Meldung As String
         Dim Titel As MsgBoxStyle
         Dim Config As String = ""
+        Dim blnGeloescht As Boolean = False
         ' Keep this copy. strDatenbank is set to "" further down before the DROP runs, and only
         ' this local copy still holds the name to delete.
         Dim strDatenbankL As String = strDatenbank
@@ -1098,18 +1099,19 @@ Public Class frmZentral
                         ' the pattern above limits it to letters, digits, underscore and $. A name
                         ' that does not match sends no statement at all.
                         Config = "DROP DATABASE " & strDatenbankL & ""
-                        DB_Connection.SQLCommand(Config)
+                        blnGeloescht = DB_Connection.SQLCommand(Config)
                     End If
                     'Begründung: wegen Transaktionsfehlen - wegen fehlendem Commit !
                     '############################################
                 Catch ex As Exception
-                    ' The raw database error is shown as it is, and the general deletion notice
-                    ' follows afterwards.
+                    ' The raw database error is shown as it is, and no deletion notice follows.
                     MsgBox(ex.Message)
                 End Try
 
                 'Meldung anzeigen
-                MsgBox(My.Resources.TexteAllgemein.HinweisBetriebGeloescht, MsgBoxStyle.Information, "BeTa7")
+                If blnGeloescht Then
+                    MsgBox(My.Resources.TexteAllgemein.HinweisBetriebGeloescht, MsgBoxStyle.Information, "BeTa7")
+                End If
             End If
         End If
 
