@@ -232,7 +232,7 @@ Module mdlDBAbfragen
             Try
                 Rows = DBTable.Select(strFilter, strSort)
             Catch ex As Exception
-                Return strPersonalname
+                Return ex.Message
             End Try
 
             lngAnz = Rows.GetUpperBound(0) + 1
@@ -243,8 +243,8 @@ Module mdlDBAbfragen
                 strPersonalname = "unbekannter RFID-Code!"
             End If
 
-        Catch
-
+        Catch ex As Exception
+            strPersonalname = ex.Message
         End Try
 
         PersonalNameAusRFID = strPersonalname
@@ -286,7 +286,7 @@ Module mdlDBAbfragen
             Try
                 Rows = DBTable.Select(strFilter, strSortierung)
             Catch ex As Exception
-                Return strPersonalname
+                Return ex.Message
             End Try
 
             lngAnz = Rows.GetUpperBound(0) + 1
@@ -301,8 +301,8 @@ Module mdlDBAbfragen
                 strPersonalname = "unbekannter RFID-Code!"
             End If
 
-        Catch
-
+        Catch ex As Exception
+            strPersonalname = ex.Message
         End Try
 
         UserAusRFID = strPersonalname
