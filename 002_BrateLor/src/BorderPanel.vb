@@ -117,6 +117,10 @@ Public Class BorderPanel
         End Get
         Set(value As Integer)
             intBorderSize = value
+            picBorderTop.Height = intBorderSize
+            picBorderBottom.Height = intBorderSize
+            picBorderLeft.Width = intBorderSize
+            picBorderRight.Width = intBorderSize
             'Rahmen anpassen
             RahmenAnpassen()
         End Set
