@@ -21,14 +21,16 @@ Public Class clsRead64bitRegistryFrom32bitApp
 
         Try
             '64-Bit
-            Dim key64 As RegistryKey = RegistryKey.OpenBaseKey(RegistryHive.LocalMachine, RegistryView.Registry64)
-            ' strPfad is relative to SOFTWARE, so it must not start with SOFTWARE itself.
-            key64 = key64.OpenSubKey("SOFTWARE\" + strPfad)
-            If key64 IsNot Nothing Then
-                ' A missing value makes GetValue return Nothing, so ToString throws and the Catch
-                ' yields an empty string. A missing key also leaves an empty string.
-                value = key64.GetValue(strvalue).ToString()
-            End If
+            Using base64 As RegistryKey = RegistryKey.OpenBaseKey(RegistryHive.LocalMachine, RegistryView.Registry64)
+                ' strPfad is relative to SOFTWARE, so it must not start with SOFTWARE itself.
+                Using key64 As RegistryKey = base64.OpenSubKey("SOFTWARE\" + strPfad)
+                    If key64 IsNot Nothing Then
+                        ' A missing value makes GetValue return Nothing, so ToString throws and the Catch
+                        ' yields an empty string. A missing key also leaves an empty string.
+                        value = key64.GetValue(strvalue).ToString()
+                    End If
+                End Using
+            End Using
             strAusgabe64 = value
         Catch ex As Exception
             strAusgabe64 = ""
@@ -37,11 +39,13 @@ Public Class clsRead64bitRegistryFrom32bitApp
         ' Kept in its own Try so a failed 64-bit read still lets the 32-bit read run.
         Try
             '32-Bit
-            Dim key32 As RegistryKey = RegistryKey.OpenBaseKey(RegistryHive.LocalMachine, RegistryView.Registry32)
-            key32 = key32.OpenSubKey("SOFTWARE\" + strPfad)
-            If key32 IsNot Nothing Then
-                value32 = key32.GetValue(strvalue).ToString()
-            End If
+            Using base32 As RegistryKey = RegistryKey.OpenBaseKey(RegistryHive.LocalMachine, RegistryView.Registry32)
+                Using key32 As RegistryKey = base32.OpenSubKey("SOFTWARE\" + strPfad)
+                    If key32 IsNot Nothing Then
+                        value32 = key32.GetValue(strvalue).ToString()
+                    End If
+                End Using
+            End Using
             strAusgabe32 = value32
         Catch ex As Exception
             strAusgabe32 = ""
