@@ -18,6 +18,7 @@ Public Class clsZusatz
     Private ChineseTime As String = "hh:mm:ss"
     Private PolishDate As String = "yyyy-MM-dd"
     Private PolishTime As String = "hh:mm:ss"
+    Private Shared objZufall As New Random()
 
 #End Region
 
@@ -192,7 +193,9 @@ Public Class clsZusatz
 
         Try
             strDatumZerlegt = strDatum.Split(".")
-            MySQLDateTimeByText = strDatumZerlegt(2) & "-" & strDatumZerlegt(1) & "-" & strDatumZerlegt(0)
+            Dim strJahrZeit() As String = strDatumZerlegt(2).Split(" "c)
+            MySQLDateTimeByText = strJahrZeit(0) & "-" & strDatumZerlegt(1) & "-" & strDatumZerlegt(0)
+            If strJahrZeit.Length > 1 Then MySQLDateTimeByText = MySQLDateTimeByText & " " & strJahrZeit(1)
         Catch ex As Exception
             MySQLDateTimeByText = "0000-00-00 00:00:00"
         End Try
@@ -232,7 +235,6 @@ Public Class clsZusatz
             If InStr(ImString, alt) <> 0 Then
                 intAltPos = InStr(ImString, alt)
                 ImString = Left(ImString, intAltPos - 1) + neu + Right(ImString, Len(ImString) + 1 - intAltPos - Len(alt))
-                ImString = Trim(ImString)
             End If
         Loop Until InStr(ImString, alt) = 0
         Return ImString
@@ -261,8 +263,7 @@ Public Class clsZusatz
             If Asc(strBuchst) > 47 And Asc(strBuchst) < 58 Then strTemp = strTemp + strBuchst
         Next i
 
-        Randomize()
-        NeueNummer = (Rnd() * 10000000000)
+        NeueNummer = (objZufall.NextDouble() * 10000000000)
         strTemp = strTemp + NullstellenAuffuellen(10, CStr(NeueNummer))
         Return strTemp
     End Function
