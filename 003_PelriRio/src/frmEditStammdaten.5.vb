@@ -295,6 +295,7 @@ Partial Public Class frmEditStammdaten
         If DB_Connection.SQLCommand(strSQL) = False Then
             MsgBox(My.Resources.TexteAllgemein.strFehlerUebertragung, MsgBoxStyle.Exclamation, My.Resources.TexteAllgemein.strFehler)
             bolFehler = False
+            Return RetVal
         End If
 
         'Zusatzartikel erzeugen um eine Standartzuordnung zu gewährleisten
@@ -302,8 +303,8 @@ Partial Public Class frmEditStammdaten
         'Bei Kulturen: 1000
         ID = ErstelleID()
         ' Every new crop group gets a default link to location 1000, valid 1950-01-01 to
-        ' 2050-01-01. This insert runs even if the group insert above failed, so it can point at a
-        ' KulturID that was never stored.
+        ' 2050-01-01. This insert runs only after the group insert above succeeded, so it always
+        ' points at a stored KulturID.
         strSQL = "Insert Into kulturstandorte (KulturID,StandortID,Beginn,Ende,ID,LetzteAenderung) " &
                  "Values (" & NewInt & ",1000,'" & "1950-01-01" & "','" & "2050-01-01" & "','" &
                      ID & "','" & MySQLDateTime(Now) & "') "
@@ -507,6 +508,7 @@ Partial Public Class frmEditStammdaten
         If DB_Connection.SQLCommand(strSQL) = False Then
             MsgBox(My.Resources.TexteAllgemein.strFehlerUebertragung, MsgBoxStyle.Exclamation, My.Resources.TexteAllgemein.strFehler)
             bolFehler = False
+            Return RetVal
         End If
 
         'Zusatzartikel erzeugen um eine Standartzuordnung zu gewährleisten
@@ -514,8 +516,8 @@ Partial Public Class frmEditStammdaten
         'Bei Kulturen: 1000
         ID = ErstelleID()
         ' This mirrors the crop group case with the roles swapped: crop 1000 is linked to the new
-        ' location group. The same dates apply, and this insert also runs after a failed first
-        ' insert.
+        ' location group. The same dates apply, and this insert also runs only after a successful
+        ' first insert.
         strSQL = "Insert Into kulturstandorte (KulturID,StandortID,Beginn,Ende,ID,LetzteAenderung) " &
                  "Values (1000," & NewInt & ",'" & "1950-01-01" & "','" & "2050-01-01" & "','" &
                      ID & "','" & MySQLDateTime(Now) & "') "
@@ -777,8 +779,8 @@ Partial Public Class frmEditStammdaten
             Next
         End If
 
-        ' This needs at least one packaging unit. With an empty list, setting index 0 throws.
-        cboMaterialVE.SelectedIndex = 0
+        ' The first packaging unit is preselected. With an empty list nothing is selected.
+        If cboMaterialVE.Items.Count > 0 Then cboMaterialVE.SelectedIndex = 0
 
         txtMaterialBemerkung.Text = ""
         cboMaterialAktuell.SelectedIndex = 1
