@@ -39,13 +39,13 @@ Partial Public Class frmEditStammdaten
 
 
             ' Members are moved before the group row is deleted, so none are left pointing to a
-            ' missing UeberID. A failed move does not stop the delete.
+            ' missing UeberID. A failed move stops the delete.
             If DB_Connection.SQLCommand(strSQL) = False Then MsgBox(My.Resources.TexteAllgemein.strFehlerUebertragung, MsgBoxStyle.Exclamation, My.Resources.TexteAllgemein.strFehler) : blnErfolg = False
 
             strSQL = "Delete From material Where MaterialID = " & intKey
 
 
-            If DB_Connection.SQLCommand(strSQL) = False Then MsgBox(My.Resources.TexteAllgemein.strFehlerUebertragung, MsgBoxStyle.Exclamation, My.Resources.TexteAllgemein.strFehler) : blnErfolg = False
+            If blnErfolg AndAlso DB_Connection.SQLCommand(strSQL) = False Then MsgBox(My.Resources.TexteAllgemein.strFehlerUebertragung, MsgBoxStyle.Exclamation, My.Resources.TexteAllgemein.strFehler) : blnErfolg = False
 
             If blnErfolg Then LoeschenMaterialGruppe = True
         End If
