@@ -169,6 +169,15 @@ Public Class frmEditVE
 
         ' -------------------------------
         ' Erstellen des Kopfes für die Darstellung
+        For Spalte = 1 To lblAnzeigeUeberschrift.GetUpperBound(0)
+            If lblAnzeigeUeberschrift(Spalte) IsNot Nothing Then
+                Dim fntAlt As Font = lblAnzeigeUeberschrift(Spalte).Font
+                lblAnzeigeUeberschrift(Spalte).Dispose()
+                fntAlt.Dispose()
+            End If
+        Next
+        ReDim lblAnzeigeUeberschrift(0)
+
         Spalte = 0
 
 
