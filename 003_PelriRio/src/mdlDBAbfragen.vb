@@ -401,7 +401,7 @@ Module mdlDBAbfragen
         Dim strSort As String = ""
         Dim intAnz As Integer = 0
 
-        ' Remains empty when a user is found. It also stays empty if the lookup throws.
+        ' Remains empty when a user is found. A failed lookup sets an error text.
         UserAusRFID = ""
 
         If strRFID = "" Then
@@ -416,6 +416,7 @@ Module mdlDBAbfragen
                 Try
                     Rws = dtaTemp.Select(strSuche, strSort)
                 Catch exALL As Exception
+                    UserAusRFID = "Fehler beim Lesen der Personaldaten!"
                     Exit Function
                 End Try
 
@@ -432,6 +433,7 @@ Module mdlDBAbfragen
                 End If
 
             Catch exALL As Exception
+                UserAusRFID = "Fehler beim Lesen der Personaldaten!"
             End Try
         End If
 
