@@ -116,7 +116,7 @@ Public Class clsAccess
     Public Sub DBSchliessen()
         ' Errors while closing are ignored and no message is shown.
         Try
-            Me.Rs01.Close()
+            If Me.Rs01.State <> ObjectStateEnum.adStateClosed Then Me.Rs01.Close()
             Me.Conn.Close()
         Catch ex As Exception
 

@@ -37,6 +37,11 @@ Namespace ADODB
         adLockBatchOptimistic = 4
     End Enum
 
+    Public Enum ObjectStateEnum
+        adStateClosed = 0
+        adStateOpen = 1
+    End Enum
+
 #End Region
 
 #Region " Eigenschaften "
@@ -86,6 +91,8 @@ Namespace ADODB
         Public Property CursorLocation As CursorLocationEnum = CursorLocationEnum.adUseServer
         Public Property LockType As LockTypeEnum = LockTypeEnum.adLockReadOnly
         Public Property Source As Object
+        ''' <summary>Stays closed, since Open always fails here.</summary>
+        Public ReadOnly Property State As ObjectStateEnum = ObjectStateEnum.adStateClosed
 
         Public Sub Open()
             Dim c As Connection = TryCast(ActiveConnection, Connection)
