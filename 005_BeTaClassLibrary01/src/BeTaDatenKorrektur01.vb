@@ -569,7 +569,7 @@ Public Class BeTaDatenKorrektur01
         letztelndex = 0
         Dim blnAuftausuchen As Boolean = False
         For intZaehler1 = 6 To 1 Step -1
-            If VerschiebeUCO(intZaehler1).UCO.Aktiv = True And VerschiebeUCO(intZaehler1).UCO.Visible = True Then
+            If VerschiebeUCO(intZaehler1).UCO IsNot Nothing AndAlso VerschiebeUCO(intZaehler1).UCO.Aktiv = True And VerschiebeUCO(intZaehler1).UCO.Visible = True Then
                 If VerschiebeUCO(intZaehler1).UCO.Left + VerschiebeUCO(intZaehler1).UCO.Width > panEingabemasken.Width Then
                     intZaehlerUntergetaucht = intZaehlerUntergetaucht + 1
                     ReDim Preserve UntergetauchtesUCO(intZaehlerUntergetaucht)
@@ -614,6 +614,7 @@ Public Class BeTaDatenKorrektur01
     End Sub
 
     Private Sub cmdBlaetternNachLinks_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBlaetternNachLinks.Click
+        If AnzahlAngezeigteUCOs() = 0 Then Exit Sub
         ErmittelLetztesUCO()
 
         timAuftauchenTest.Enabled = False    'Timer Auftauchen beenden, um ein Überjonglieren nach links zu verhindern
@@ -915,13 +916,13 @@ Public Class BeTaDatenKorrektur01
     End Sub
 
     Private Sub txtZRAnfang_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtZRAnfang.DoubleClick
-        mocDatum.SetDate(CDate(txtZRAnfang.Text))
+        If IsDate(txtZRAnfang.Text) Then mocDatum.SetDate(CDate(txtZRAnfang.Text))
         intKalenderAufruf = 0
         panKalender.Visible = True
     End Sub
 
     Private Sub txtZREnde_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtZREnde.DoubleClick
-        mocDatum.SetDate(CDate(txtZREnde.Text))
+        If IsDate(txtZREnde.Text) Then mocDatum.SetDate(CDate(txtZREnde.Text))
         intKalenderAufruf = 1
         panKalender.Visible = True
     End Sub
