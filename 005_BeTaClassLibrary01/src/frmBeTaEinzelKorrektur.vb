@@ -34,14 +34,20 @@ Public Class frmBeTaEinzelKorrektur
     ''' </summary>
     Dim datAnzeigeDatum As DateTime = Now
 
+    ''' <summary>True once Anzeige has built the inputs.</summary>
+    Dim blnAngezeigt As Boolean = False
+
 #End Region
 
     ''' <summary>
-    ''' Anzeige runs on every activation, not only the first, so the inputs are rebuilt from strText
-    ''' each time the dialog regains focus.
+    ''' Anzeige runs on the first activation only, so the inputs are built from strText once and
+    ''' keep the user's edits when the dialog regains focus.
     ''' </summary>
     Private Sub frmBeTaEinzelKorrektur_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
-        Anzeige()
+        If Not blnAngezeigt Then
+            blnAngezeigt = True
+            Anzeige()
+        End If
     End Sub
 
     Private Sub frmBeTaEinzelKorrektur_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -260,6 +266,7 @@ Public Class frmBeTaEinzelKorrektur
                 Case 1
                     ' The grid shows names but the table stores IDs, so the ID of the chosen entry
                     ' is written and the grid cell gets the shown text.
+                    If cboAktuell Is Nothing Then Exit Select
                     strSQL = "Update taetigkeiten Set " & strFeldname & " = " & cboAktuell.ItemIntData & " Where TaetigkeitenID = " & intID
                     DB_Connection.SQLCommand(strSQL)
                     ' The cell is only updated after SQLCommand returns. If it throws, the grid
@@ -294,9 +301,9 @@ Public Class frmBeTaEinzelKorrektur
 
     Private Sub txtDatum_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDatum.DoubleClick
 
-        ' The text is implicitly converted to a date with the current culture. Empty or unreadable
-        ' text throws here.
-        mocDatum.SetDate(txtDatum.Text)
+        ' The text is converted to a date with the current culture. Empty or unreadable
+        ' text leaves the calendar on its current date.
+        If IsDate(txtDatum.Text) Then mocDatum.SetDate(CDate(txtDatum.Text))
         mocDatum.Visible = True
         mocDatum.BringToFront()
         Me.Height = 180
@@ -318,7 +325,9 @@ Public Class frmBeTaEinzelKorrektur
     ''' A click on the form background closes the calendar and restores the one-row height.
     ''' </summary>
     Private Sub frmBeTaEinzelKorrektur_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseClick
-        mocDatum.Visible = False
-        Me.Height = 90
+        If mocDatum.Visible Then
+            mocDatum.Visible = False
+            Me.Height = 90
+        End If
     End Sub
 End Class
