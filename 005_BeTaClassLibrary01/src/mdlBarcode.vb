@@ -226,6 +226,7 @@ Module mdlBarcode
                     End If
                     ' A newly scanned material starts in whole-number entry.
                     blnLetztesMaterialNachKommaStelle = False
+                    intAnzahlNachKommaNullStellen = 0
                     AbsendeForm.ZeigeEingegebeneDaten()
                 Else
                     strKulturname = "Ungültiger Barcode!"
@@ -411,6 +412,8 @@ Module mdlBarcode
                                 snglMaterialwert = snglMaterialwert * 10
                             Case "0100"
                                 snglMaterialwert = 0
+                                blnLetztesMaterialNachKommaStelle = False
+                                intAnzahlNachKommaNullStellen = 0
                         End Select
                         ' The result is written back on every key, so the next 97 scan starts from
                         ' this value. Single holds about seven significant digits, so longer
