@@ -168,10 +168,10 @@ Public Class clsExcelUebergabe
         On Error GoTo 0
 
         If xlApplLief = True Then
-            ' A running but invisible instance is not reused; every EXCEL.EXE process on the
-            ' machine is ended, visible ones included, and a fresh instance is started instead.
+            ' A running but invisible instance is not reused; it is released and a fresh
+            ' instance is started instead.
             If xlAppl.Visible = False Then
-                ExcelProcessSchliessen()
+                xlAppl = Nothing
                 xlApplLief = False
             End If
         End If
@@ -236,6 +236,9 @@ Public Class clsExcelUebergabe
             If strTabellenName = "" Then
                 strTabellenName = "BeTa - Auswertung"
             Else
+                If Len(strTabellenName) > 24 Then
+                    strTabellenName = Microsoft.VisualBasic.Left(strTabellenName, 24)
+                End If
                 strTabellenName = "BeTa - " & strTabellenName
             End If
 
@@ -244,7 +247,7 @@ Public Class clsExcelUebergabe
                 If xlWs2.Name = strTabellenName Then
                     ' Only one suffix is tried, e.g. "BeTa - Auswertung" becomes "BeTa -
                     ' Auswertung-3" when the workbook now has 3 sheets.
-                    strTabellenName = strTabellenName & "-" & intLetzeKoordinate
+                    strTabellenName = Microsoft.VisualBasic.Left(strTabellenName, 31 - Len("-" & intLetzeKoordinate)) & "-" & intLetzeKoordinate
                     Exit For
                 End If
             Next
@@ -269,6 +272,11 @@ Public Class clsExcelUebergabe
         Next
 
         If Tabelle.AnzeigenZeilenUeberschrift Then
+            If Tabelle.Spaltenformat(0) = 2 Then
+                xlWS.Range("A:A").NumberFormat = "d.m.yyyy"
+            Else
+                xlWS.Range("A:A").NumberFormat = "@"
+            End If
             For intZeile = 1 To intAnzahlZeilen
                 ' Row headings start in row 2, level with the first data row, because row 1 holds
                 ' the column headings.
@@ -402,6 +410,7 @@ Public Class clsExcelUebergabe
 
 L0:
 
+        WarteFenster.Close()
         MsgBox(My.Resources.TexteAllgemein.HinweisKeineExcelVerbindung, _
             MsgBoxStyle.Exclamation, "BeTa7")
 
