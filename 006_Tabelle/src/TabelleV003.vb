@@ -480,9 +480,9 @@ Public Class Tabelle
 
     End Sub
     Public Sub LoeschenEinzelMarkierung()
-        ' A Y of 0 is treated as "no marked cell".
+        ' Y holds the grid row plus 1; a Y of 0 is treated as "no marked cell".
         If Me.poiLetzteMarkierteZelle.Y > 0 Then
-            Me.Rows(Me.poiLetzteMarkierteZelle.Y).Cells(Me.poiLetzteMarkierteZelle.X).Style.BackColor = Me.DefaultCellStyle.BackColor
+            Me.Rows(Me.poiLetzteMarkierteZelle.Y - 1).Cells(Me.poiLetzteMarkierteZelle.X).Style.BackColor = Me.DefaultCellStyle.BackColor
             Me.poiLetzteMarkierteZelle.X = 0
             Me.poiLetzteMarkierteZelle.Y = 0
         End If
@@ -526,7 +526,7 @@ Public Class Tabelle
         ' Restores the previous yellow mark before a new one is set, so at most one cell stays
         ' marked.
         If Me.poiLetzteMarkierteZelle.Y > 0 Then
-            Me.Rows(Me.poiLetzteMarkierteZelle.Y).Cells(Me.poiLetzteMarkierteZelle.X).Style.BackColor = Me.DefaultCellStyle.BackColor
+            Me.Rows(Me.poiLetzteMarkierteZelle.Y - 1).Cells(Me.poiLetzteMarkierteZelle.X).Style.BackColor = Me.DefaultCellStyle.BackColor
         End If
 
         If e.Button = MouseButtons.Right Then
@@ -536,7 +536,7 @@ Public Class Tabelle
             ElseIf blnKorrekturModus Then
                 Me.Rows(e.RowIndex).Cells(e.ColumnIndex).Style.BackColor = Color.Yellow
                 Me.poiLetzteMarkierteZelle.X = e.ColumnIndex
-                Me.poiLetzteMarkierteZelle.Y = e.RowIndex
+                Me.poiLetzteMarkierteZelle.Y = e.RowIndex + 1
                 ' Passes the row ID, the public row and column numbers, the cell value and the
                 ' column name.
                 RaiseEvent ZellenKlick(intZeilenID(i), i, k, Me.Rows(InterneTabellenZeile(i)).Cells(InterneTabellenSpalte(k)).Value, Me.Columns(InterneTabellenSpalte(k)).Name)
