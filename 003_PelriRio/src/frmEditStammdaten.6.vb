@@ -640,7 +640,7 @@ Partial Public Class frmEditStammdaten
         'Datensatz löschen
         strSQL = "Delete From personal Where PersonalID = " & intKey
 
-        If DB_Connection.SQLCommand(strSQL) = False Then    'Fehler, da können wir das Programm nicht weiterlaufen lassen ... Abbruch!
+        If blnError AndAlso DB_Connection.SQLCommand(strSQL) = False Then    'Fehler, da können wir das Programm nicht weiterlaufen lassen ... Abbruch!
             MsgBox(My.Resources.TexteAllgemein.strFehlerUebertragung, MsgBoxStyle.Exclamation, My.Resources.TexteAllgemein.strFehler)
             blnError = False
         End If
@@ -701,7 +701,7 @@ Partial Public Class frmEditStammdaten
         'Datensatz löschen
         strSQL = "Delete From kulturen Where KulturID = " & intKey
 
-        If DB_Connection.SQLCommand(strSQL) = False Then    'Fehler, da können wir das Programm nicht weiterlaufen lassen ... Abbruch!
+        If blnError AndAlso DB_Connection.SQLCommand(strSQL) = False Then    'Fehler, da können wir das Programm nicht weiterlaufen lassen ... Abbruch!
             MsgBox(My.Resources.TexteAllgemein.strFehlerUebertragung, MsgBoxStyle.Exclamation, My.Resources.TexteAllgemein.strFehler)
             blnError = False
         End If
@@ -762,7 +762,7 @@ Partial Public Class frmEditStammdaten
         'Datensatz löschen
         strSQL = "Delete From standorte Where StandortID = " & intKey
 
-        If DB_Connection.SQLCommand(strSQL) = False Then    'Fehler, da können wir das Programm nicht weiterlaufen lassen ... Abbruch!
+        If blnError AndAlso DB_Connection.SQLCommand(strSQL) = False Then    'Fehler, da können wir das Programm nicht weiterlaufen lassen ... Abbruch!
             MsgBox(My.Resources.TexteAllgemein.strFehlerUebertragung, MsgBoxStyle.Exclamation, My.Resources.TexteAllgemein.strFehler)
             blnError = False
         End If
@@ -821,7 +821,7 @@ Partial Public Class frmEditStammdaten
         'Datensatz löschen
         strSQL = "Delete From stdtaetigkeiten Where StdTaetigkeitID = " & intKey
 
-        If DB_Connection.SQLCommand(strSQL) = False Then    'Fehler, da können wir das Programm nicht weiterlaufen lassen ... Abbruch!
+        If blnError AndAlso DB_Connection.SQLCommand(strSQL) = False Then    'Fehler, da können wir das Programm nicht weiterlaufen lassen ... Abbruch!
             MsgBox(My.Resources.TexteAllgemein.strFehlerUebertragung, MsgBoxStyle.Exclamation, My.Resources.TexteAllgemein.strFehler)
             blnError = False
         End If
