@@ -556,8 +556,7 @@ Module mdlDBAbfragen
 
     ''' <summary>
     ''' Returns "" after filling User from the first match, or a message when there is no chip or no
-    ''' match. User is written only on a match, so an empty return alone does not prove User was
-    ''' filled: a failed query or Select also returns "".
+    ''' match, or an error text when the query or Select fails. User is written only on a match.
     ''' </summary>
     Public Function UserAusRFID(ByVal strRFID As String, ByRef User As BrateLor.clsUser) As String
         Dim dhaKontrolle As DataRow() 'verwendet um Namen in Eingabemaske automatisch einzutragen (keine Kontrolle, sondern Abkürzung)
@@ -584,6 +583,7 @@ Module mdlDBAbfragen
                 Try
                     dhaKontrolle = dttRFID.Select(strWhereRFID, strSortRFID)
                 Catch ex As Exception
+                    UserAusRFID = "Fehler beim Lesen der Personaldaten!"
                     Exit Function
                 End Try
 
@@ -602,7 +602,7 @@ Module mdlDBAbfragen
                 End If
 
             Catch ex As Exception
-
+                UserAusRFID = "Fehler beim Lesen der Personaldaten!"
             End Try
 
         End If
