@@ -224,6 +224,13 @@ Public Class BetriebDruckTests
         Assert.Equal("BeTa7 - T Infos O'Neu", Zentralform.Text)
         Bedienen(Sub() Zentralform.BetriebsinformationenToolStripMenuItem.PerformClick(), DialogResult.OK, Sub(f) CType(f, frmBetriebsInfos).cmdOK.PerformClick())
         Assert.Equal("T Infos O'Neu", Wert("t_infos", "Select strNameBetrieb from system Where ID = 0"))
+        ' ein Name nur aus Leerzeichen wird nicht gespeichert
+        Bedienen(Sub() Zentralform.BetriebsinformationenToolStripMenuItem.PerformClick(), DialogResult.OK,
+                 Sub(f)
+                     CType(f, frmBetriebsInfos).txtBetriebsname.Text = "   "
+                     CType(f, frmBetriebsInfos).cmdOK.PerformClick()
+                 End Sub)
+        Assert.Equal("T Infos O'Neu", Wert("t_infos", "Select strNameBetrieb from system Where ID = 0"))
     End Sub
 
     <Fact>

@@ -193,6 +193,10 @@ Public Class EingabeKorrekturTests
             b.Close()
             Dim k As BeTaDatenKorrektur01 = Oeffnen(New BeTaDatenKorrektur01 With {.Modus = 0})
             Assert.Equal({Today, Today}, {CDate(k.txtZRAnfang.Text), CDate(k.txtZREnde.Text)})
+            ' ein Doppelklick auf ein vertipptes Datum öffnet den Kalender
+            k.txtZRAnfang.Text = "3.13.x"
+            GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(k.txtZRAnfang, {EventArgs.Empty})
+            Assert.True(k.panKalender.Visible)
             k.Close()
         Finally
             Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(strRegPfad & "\Eingabe", False)
@@ -349,6 +353,15 @@ Public Class EingabeKorrekturTests
         Scannen(f, "910002")
         Assert.Equal(0, f.DatenauswahlKulturen.AnzahlDaten)
         Assert.Equal(0, f.DatenauswahlMaterial.AnzahlDaten)
+
+        ' eine Null nach dem Komma gilt nicht für das nächste Material; 0100 setzt auf ganze Zahlen zurück
+        For Each strCode As String In {"500001", "970001", "970010", "970000", "500002", "970010", "970005"}
+            Scannen(f, strCode)
+        Next
+        Assert.Equal(0.5F, f.DatenauswahlMaterial.Amount(1002))
+        Scannen(f, "970100")
+        Scannen(f, "970003")
+        Assert.Equal(3.0F, f.DatenauswahlMaterial.Amount(1002))
     End Sub
 
 #End Region
@@ -456,8 +469,11 @@ Public Class EingabeKorrekturTests
 
             ZelleAendern(t, 1, Sub(d) d.cboDaten.SelectedIndex = d.cboDaten.FindStringExact("Paul Huber"))
             ZelleAendern(t, 5, Sub(d) d.cboDaten.SelectedIndex = d.cboDaten.FindStringExact("Kalk"))
-            ' das Datum so, wie der Kalender des Dialogs es schreibt
-            ZelleAendern(t, 6, Sub(d) d.txtDatum.Text = Format(New Date(2026, 3, 10), "Short Date"))
+            ' das Datum so, wie der Kalender des Dialogs es schreibt; ein erneutes Aktivieren behält es
+            ZelleAendern(t, 6, Sub(d)
+                                   d.txtDatum.Text = Format(New Date(2026, 3, 10), "Short Date")
+                                   Aktivieren(d)
+                               End Sub)
             ZelleAendern(t, 8, Sub(d) d.txtZeitdauer.Text = "0,75")
 
             Dim r As DataRow = Zeilen(Verbindung, "SELECT PersonalID,MaterialID,Datum,Zeitdauer FROM taetigkeiten WHERE TaetigkeitenID = " & intID).Rows(0)
@@ -466,6 +482,8 @@ Public Class EingabeKorrekturTests
             Assert.Equal(New Date(2026, 3, 10), CDate(r("Datum")))
             Assert.Equal(0.75, CDbl(r("Zeitdauer")), 3)
             Assert.Equal({"Paul Huber", "Kalk"}, {t.ZellenText(1, 1), t.ZellenText(1, 5)})
+            ' nur die zuletzt geklickte Zelle bleibt gelb markiert, auch in der ersten Zeile
+            Assert.NotEqual(Drawing.Color.Yellow, t.Rows(0).Cells(0).Style.BackColor)
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = Kultur
         End Try
