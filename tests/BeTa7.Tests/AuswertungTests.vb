@@ -169,7 +169,7 @@ Public Class AuswertungTests
 #Region "Übersicht Tagebuchdaten (Modus 0)"
 
     ''' <summary>
-    ''' Job 1: Zeitraum wählen, Weiter; die Tabelle listet jeden Eintrag des Zeitraums. Danach
+    ''' Zeitraum wählen, Weiter; die Tabelle listet jeden Eintrag des Zeitraums. Danach
     ''' sortieren, Spalte ausblenden, Kategorien umstellen, aktualisieren, Excel, neue Auswahl.
     ''' </summary>
     <Fact>
@@ -267,7 +267,7 @@ Public Class AuswertungTests
     End Function
 
     ''' <summary>
-    ''' Job 2: Zeilen Personal, Spalten Tätigkeit; jede Zelle ist die Summe der Zeitdauer, dazu
+    ''' Zeilen Personal, Spalten Tätigkeit; jede Zelle ist die Summe der Zeitdauer, dazu
     ''' Zeilen-, Spalten- und Gesamtsummen; leere Zeilen/Spalten ("-") fallen weg; Excel-Export.
     ''' </summary>
     <Fact>

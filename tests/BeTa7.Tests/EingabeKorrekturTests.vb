@@ -76,7 +76,7 @@ Public Class EingabeKorrekturTests
 #Region "Eingabe mit Maus und Touchscreen, Kontrollfenster"
 
     ''' <summary>
-    ''' Job 1 und 4: Auswahl in allen sechs Masken, Speichern öffnet das Kontrollfenster, dessen
+    ''' Auswahl in allen sechs Masken, Speichern öffnet das Kontrollfenster, dessen
     ''' Speichern schreibt eine Zeile je Person mit IDs, Datum, Zeitanteil und Materialmenge.
     ''' </summary>
     <Fact>
@@ -130,7 +130,7 @@ Public Class EingabeKorrekturTests
     End Sub
 
     ''' <summary>
-    ''' Job 2 und 4: Touchscreen-Modus mit Tag/Monat/Jahr-Feldern; ohne Kontrollfenster wird sofort
+    ''' Touchscreen-Modus mit Tag/Monat/Jahr-Feldern; ohne Kontrollfenster wird sofort
     ''' gespeichert, leere Kategorien als Standardeintrag 1000.
     ''' </summary>
     <Fact>
@@ -207,7 +207,7 @@ Public Class EingabeKorrekturTests
         End Try
     End Sub
 
-    ''' <summary>Job 4: das Kontrollfenster speichert nach der eingestellten Zeit selbst.</summary>
+    ''' <summary>Das Kontrollfenster speichert nach der eingestellten Zeit selbst.</summary>
     <Fact>
     Public Sub Kontrollfenster_SpeichertNachAblaufDerZeitSelbst()
         Dim f As BeTaDatenEingabe01 = Oeffnen(New BeTaDatenEingabe01)
@@ -227,7 +227,7 @@ Public Class EingabeKorrekturTests
     End Sub
 
     ''' <summary>
-    ''' Job 4: Zurück schreibt nichts und lässt keine Standardeinträge (1000) in der Auswahl zurück,
+    ''' Zurück schreibt nichts und lässt keine Standardeinträge (1000) in der Auswahl zurück,
     ''' so dass ein späteres Speichern nur die gewählten Einträge schreibt.
     ''' </summary>
     <Fact>
@@ -265,7 +265,7 @@ Public Class EingabeKorrekturTests
     End Sub
 
     ''' <summary>
-    ''' Job 3: sechsstellige Codes wählen Person, Kultur, Standort, Tätigkeit und Material; die
+    ''' Sechsstellige Codes wählen Person, Kultur, Standort, Tätigkeit und Material; die
     ''' Sonderfunktionen setzen Menge, Zeitdauer und Datum und speichern (ohne Kontrollfenster
     ''' sofort); 10008 löscht den letzten Stapel wieder.
     ''' </summary>
@@ -310,7 +310,7 @@ Public Class EingabeKorrekturTests
     End Sub
 
     ''' <summary>
-    ''' Job 3 in der Nutzung 1 (Kulturen/Standortverteilung): nur ein Standort gescannt, die Kulturen
+    ''' In der Nutzung 1 (Kulturen/Standortverteilung): nur ein Standort gescannt, die Kulturen
     ''' des Standorts kommen aus kulturstandorte; Zeit und Mengen werden auf alle Zeilen verteilt,
     ''' so dass ihre Summen den Eingaben entsprechen.
     ''' </summary>
@@ -332,7 +332,7 @@ Public Class EingabeKorrekturTests
         Assert.Equal(2, dt.Select("KulturID = 1002").Length)
     End Sub
 
-    ''' <summary>Job 3: Zurücksetzen, Kategorie leeren und ungültige Codes.</summary>
+    ''' <summary>Zurücksetzen, Kategorie leeren und ungültige Codes.</summary>
     <Fact>
     Public Sub EingabeMitBarcodeleser_LeerenUndUngueltigerCode()
         Dim f As BeTaDatenEingabe02 = Oeffnen(New BeTaDatenEingabe02)
@@ -382,14 +382,14 @@ Public Class EingabeKorrekturTests
         Return Variablen01.DatenKorrektur01a
     End Function
 
-    ''' <summary>Job 5: Zeitraum und Tätigkeit wählen; die Liste zeigt genau die passenden Einträge.</summary>
+    ''' <summary>Zeitraum und Tätigkeit wählen; die Liste zeigt genau die passenden Einträge.</summary>
     <Fact>
     Public Sub Korrektur_ListeZeigtDieEintraegeDerAuswahl()
         Dim k As BetaDatenKorrektur01a = KorrekturOeffnen(1001)
         Assert.Equal(2, k.btbAnzeige.AnzahlZeilen)
     End Sub
 
-    ''' <summary>Job 5: markierte Zeilen löschen (Rückfrage mit Ja beantwortet).</summary>
+    ''' <summary>Markierte Zeilen löschen (Rückfrage mit Ja beantwortet).</summary>
     <Fact>
     Public Sub Korrektur_LoeschtMarkierteZeilen()
         Dim k As BetaDatenKorrektur01a = KorrekturOeffnen()
@@ -415,7 +415,7 @@ Public Class EingabeKorrekturTests
         GetType(DataGridView).GetMethod(strMethode, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(t, {e})
     End Sub
 
-    ''' <summary>Job 5: nach einer Spalte absteigend sortieren und eine Spalte ausblenden.</summary>
+    ''' <summary>Nach einer Spalte absteigend sortieren und eine Spalte ausblenden.</summary>
     <Fact>
     Public Sub Korrektur_SortierenUndSpalteAusblenden()
         Dim k As BetaDatenKorrektur01a = KorrekturOeffnen()
@@ -455,7 +455,7 @@ Public Class EingabeKorrekturTests
     End Sub
 
     ''' <summary>
-    ''' Job 5: einzelne Zellen über frmBeTaEinzelKorrektur ändern (Person und Material aus der Liste,
+    ''' Einzelne Zellen über frmBeTaEinzelKorrektur ändern (Person und Material aus der Liste,
     ''' Datum und Zeitdauer als Text); die Änderung steht in der Datenbank und in der Tabelle.
     ''' </summary>
     <Fact>
@@ -489,7 +489,7 @@ Public Class EingabeKorrekturTests
         End Try
     End Sub
 
-    ''' <summary>Job 5: Übergabe der Liste an Excel (Platzhalter schreibt die Zellen in eine Textdatei).</summary>
+    ''' <summary>Übergabe der Liste an Excel (Platzhalter schreibt die Zellen in eine Textdatei).</summary>
     <Fact>
     Public Sub Korrektur_ExcelExport()
         Microsoft.Win32.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Office\16.0\Excel\InstallRoot", "Path", AppDomain.CurrentDomain.BaseDirectory)
@@ -513,7 +513,7 @@ Public Class EingabeKorrekturTests
 
 #Region "Personenbezogene Eingabe"
 
-    ''' <summary>Job 6: die beiden personenbezogenen Eingabefenster öffnen, verbinden und laden.</summary>
+    ''' <summary>Die beiden personenbezogenen Eingabefenster öffnen, verbinden und laden.</summary>
     <Fact>
     Public Sub PersonenbezogeneEingabe_FensterOeffnen()
         Dim dd As BeTaDatenEingabe031 = Oeffnen(New BeTaDatenEingabe031)

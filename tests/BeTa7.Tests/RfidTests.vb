@@ -125,7 +125,7 @@ Public Class RfidTests
 #Region "Einstellungen: Chip codieren"
 
     ''' <summary>
-    ''' Job 1 (und das Admin-Tor der Einstellungen über den Chip): Einstellungen > Optionen im
+    ''' Das Admin-Tor der Einstellungen über den Chip: Einstellungen > Optionen im
     ''' RFID-Modus bleibt abgedeckt, bis der Admin-Chip gelesen ist; dann codiert "Karte codieren"
     ''' einen leeren Chip für Paul Huber. Die Datei hält danach die ersten 16 Stellen seiner ID,
     ''' vorn auf 20 Zeichen aufgefüllt, in den Seiten 16-20 je 4 Bytes rückwärts; das Lesegerät
@@ -181,7 +181,7 @@ Public Class RfidTests
 #Region "Eingabefenster: Chip wählt die Person"
 
     ''' <summary>
-    ''' Job 2, Eingabe mit Maus: Paul Hubers Chip wählt ihn und sperrt die Personalauswahl (ein Klick
+    ''' Eingabe mit Maus: Paul Hubers Chip wählt ihn und sperrt die Personalauswahl (ein Klick
     ''' auf Eva Roth ändert nichts); ein unbekannter Chip löscht alle Eingaben; der Admin-Chip wählt
     ''' Anna Admin und lässt die Auswahl offen.
     ''' </summary>
@@ -219,7 +219,7 @@ Public Class RfidTests
     End Sub
 
     ''' <summary>
-    ''' Job 2, Eingabe mit Barcodeleser: Paul Hubers Chip wählt ihn und sperrt die Personalauswahl
+    ''' Eingabe mit Barcodeleser: Paul Hubers Chip wählt ihn und sperrt die Personalauswahl
     ''' (Eva Roths Barcode ändert nichts); ein unbekannter Chip setzt alle Eingaben zurück; der
     ''' Admin-Chip wählt Anna Admin und lässt die Auswahl offen.
     ''' </summary>
@@ -263,7 +263,7 @@ Public Class RfidTests
 #Region "Korrektur: Admin-Tor"
 
     ''' <summary>
-    ''' Job 3, Korrektur (BeTaDatenKorrektur01, Modus 0 wie in frmZentral): mit dem Admin-Chip fällt
+    ''' Korrektur (BeTaDatenKorrektur01, Modus 0 wie in frmZentral): mit dem Admin-Chip fällt
     ''' die Abdeckung; mit dem Chip eines Mitarbeiters fragt das Fenster nach Admin und Passwort: das
     ''' richtige gibt es frei, ein falsches schließt es.
     ''' </summary>
