@@ -564,9 +564,9 @@ Public Class BeTaDatenKorrektur01
 
     Private Sub UeberpruefeUCOAnzeige()
         Dim intZaehler1 As Integer
-        Dim letztelndex As Integer
+        Dim letzterIndex As Integer
 
-        letztelndex = 0
+        letzterIndex = 0
         Dim blnAuftausuchen As Boolean = False
         For intZaehler1 = 6 To 1 Step -1
             If VerschiebeUCO(intZaehler1).UCO IsNot Nothing AndAlso VerschiebeUCO(intZaehler1).UCO.Aktiv = True And VerschiebeUCO(intZaehler1).UCO.Visible = True Then
@@ -576,10 +576,10 @@ Public Class BeTaDatenKorrektur01
                     UntergetauchtesUCO(intZaehlerUntergetaucht).UCO = VerschiebeUCO(intZaehler1).UCO
 
 
-                    letztelndex = UCOTauchWarteschlange.GetUpperBound(0)
-                    letztelndex = letztelndex + 1
-                    ReDim Preserve UCOTauchWarteschlange(letztelndex)
-                    UCOTauchWarteschlange(letztelndex).UCO = VerschiebeUCO(intZaehler1).UCO
+                    letzterIndex = UCOTauchWarteschlange.GetUpperBound(0)
+                    letzterIndex = letzterIndex + 1
+                    ReDim Preserve UCOTauchWarteschlange(letzterIndex)
+                    UCOTauchWarteschlange(letzterIndex).UCO = VerschiebeUCO(intZaehler1).UCO
                     blnAuftausuchen = True
                 End If
             End If
