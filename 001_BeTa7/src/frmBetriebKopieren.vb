@@ -247,8 +247,7 @@ Public Class frmBetriebKopieren
         Next
         If blnDBExistiert = True Then
             Me.Cursor = Cursors.Default
-            ' 48 + 4 is an exclamation icon with Yes/No buttons.
-            Antwort = MsgBox(My.Resources.TexteAllgemein.strDBUeberschreibenWiederherstellen, 48 + 4, Nothing)
+            Antwort = MsgBox(My.Resources.TexteAllgemein.strDBUeberschreibenWiederherstellen, MsgBoxStyle.Exclamation Or MsgBoxStyle.YesNo, Nothing)
             ' Answering No leaves before either script runs.
             If Antwort = MsgBoxResult.No Then
                 Exit Sub
