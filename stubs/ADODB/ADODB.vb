@@ -1,5 +1,5 @@
 ' Stand-in (stubs/): ADODB, the ActiveX Data Objects interop assembly, as far as
-' 004_BeTa7DBConnector/src/clsAccess.vb calls it. Access files are read through the Jet engine
+' BeTa7_DB_Connector/src/clsAccess.vb calls it. Access files are read through the Jet engine
 ' (Microsoft.Jet.OLEDB.4.0), a Windows component that does not exist here, so this stand-in only
 ' keeps the settings it is given: Connection.Open, Recordset.Open and Command.Execute fail with a
 ' clear message, and clsAccess runs into its own error handling.

@@ -1,5 +1,5 @@
 ' Stand-in (stubs/): Devart.Data.MySql, the Devart dotConnect for MySQL API as far as
-' 004_BeTa7DBConnector/src/clsMySQL.vb calls it. It holds only those members and hands all work on
+' BeTa7_DB_Connector/src/clsMySQL.vb calls it. It holds only those members and hands all work on
 ' to the NuGet package MySqlConnector 2.4.0 (open source, MIT). It is not the Devart product.
 
 Imports MyC = MySqlConnector

@@ -1,5 +1,5 @@
 ' Stand-in (stubs/): Microsoft.Office.Interop.Excel, the interop assembly of Microsoft Excel, as far
-' as 006_Tabelle/src/Tabelle.vb calls it. Excel is a host program that does not exist here. This
+' as Tabelle/src/Tabelle.vb calls it. Excel is a host program that does not exist here. This
 ' plain stand-in keeps the cell values it is given; when the application is made visible it writes
 ' each worksheet as a tab-separated text file into the temp folder and prints that file's path.
 ' Application carries the ProgId "Excel.Application.16", so that CreateObject finds it in the

@@ -5,7 +5,7 @@ Imports Variablen02 = BeTa_ClassLibrary02.mdlVariablen
 Imports Abfragen02 = BeTa_ClassLibrary02.mdlDBAbfragen
 
 ''' <summary>
-''' Auswertungen (007_BeTaClassLibrary02): das Auswahlfenster wird geöffnet wie im Hauptfenster
+''' Auswertungen (BeTa_ClassLibrary02): das Auswahlfenster wird geöffnet wie im Hauptfenster
 ''' (frmZentral: Verbindungsdaten über clsBeTa_CL02_DatenUebergabe, MDI-Kind mit Modus 0 oder 1),
 ''' "Weiter" öffnet die Übersicht der Tagebuchdaten (01a) oder die Statistik der Tätigkeiten (01b)
 ''' gegen einen Testbetrieb in MariaDB. Der Registry-Zweig Auswertung wird vorher gesichert und am

@@ -3,7 +3,7 @@ Imports BeTaClassLibrary01
 Imports Variablen01 = BeTaClassLibrary01.mdlVariablen
 
 ''' <summary>
-''' Tätigkeitseingabe und -korrektur (005_BeTaClassLibrary01): die Fenster werden geöffnet wie im
+''' Tätigkeitseingabe und -korrektur (BeTaClassLibrary01): die Fenster werden geöffnet wie im
 ''' Hauptfenster (frmZentral: Übergabe der Verbindungsdaten über clsBeTa_CL01_DatenUebergabe,
 ''' MDI-Kind des Hauptfensters) und arbeiten gegen einen Testbetrieb in MariaDB.
 ''' </summary>

@@ -4,7 +4,7 @@ Imports PelriRio
 Imports BeTa_DD_DatenEingabe
 
 ''' <summary>
-''' Stammdatenverwaltung (003_PelriRio): das Fenster BeTaStammdaten wird geöffnet wie im Hauptfenster
+''' Stammdatenverwaltung (PelriRio): das Fenster BeTaStammdaten wird geöffnet wie im Hauptfenster
 ''' (frmZentral: Verbindungsdaten über clsBeTa_CL03_DatenUebergabe, MDI-Kind) und arbeitet gegen einen
 ''' Testbetrieb in MariaDB. Die Dialoge (frmEditStammdaten, frmEditStandortverteilung, frmEditVE) und
 ''' die Meldungen (MsgBox) bedient ein Timer der Oberfläche, der auch in ihren modalen Schleifen läuft.
