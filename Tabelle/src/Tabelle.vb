@@ -272,6 +272,8 @@ Public Class clsExcelUebergabe
         Next
 
         If Tabelle.AnzeigenZeilenUeberschrift Then
+            'Zuerst wegen EInlesen der Datum muss vorher umkonfiguriert werden
+            'Um anschliessend als datum eingelesen zu werden
             If Tabelle.Spaltenformat(0) = 2 Then
                 xlWS.Range("A:A").NumberFormat = "d.m.yyyy"
             Else
@@ -360,13 +362,6 @@ Public Class clsExcelUebergabe
         'Nur um Uebergabe in der ersten Spalte immer als Text ableen, auch wenn es solo kein Text lebe!
         If Tabelle.AnzeigenZeilenUeberschrift Then
             xlAppl.Columns("A:A").Select()
-            'Zuerst wegen EInlesen der Datum muss vorher umkonfiguriert werden
-            'Um anschliessend als datum eingelesen zu werden
-            If Tabelle.Spaltenformat(0) = 2 Then
-                xlAppl.Selection.NumberFormat = "d.m.yyyy"
-            Else
-                xlAppl.Selection.NumberFormat = "@"
-            End If
             xlAppl.Selection.Font.Bold = True
 
         End If
