@@ -141,9 +141,7 @@ Public Class frmBetriebKopieren
     End Sub
 
     Private Sub frmBetriebKopieren_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        If blnDBVerbindung1OK = True Then
-            DB_Schliessen()
-        End If
+        DB_Schliessen()
     End Sub
 
     Private Sub cmdKopieren_Click(sender As System.Object, e As System.EventArgs) Handles cmdKopieren.Click
