@@ -349,7 +349,7 @@ Partial Public Class frmEinstellungen
     End Sub
 
     Private Sub butAdminLogIn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butAdminLogIn.Click
-        If strAdminPasswort = txtAdminPasswort.Text Then
+        If cboAdmins.SelectedIndex > 0 AndAlso strAdminPasswort = txtAdminPasswort.Text Then
             panAbdeckung.Visible = False
             Me.AcceptButton = Nothing
         Else

@@ -229,7 +229,7 @@ Partial Public Class frmEinstellungen
 
         cboAdmins.Items.Clear()
 
-        cboAdmins.Items.Add(New MyCboItem(My.Resources.TexteAllgemein.strAdminWaehlen, 0, "hallobeta7userderwelt"))
+        cboAdmins.Items.Add(New MyCboItem(My.Resources.TexteAllgemein.strAdminWaehlen, 0, String.Empty))
 
         If intLetzte > 0 Then
             For i = 0 To intLetzte - 1

@@ -48,7 +48,7 @@ Partial Public Class frmEinstellungen
     Private txtAdminPasswort As New System.Windows.Forms.TextBox
     Private WithEvents butAdminLogIn As New System.Windows.Forms.Button
     'Sachen fürs LogIn
-    Private strAdminPasswort As String = "hallobeta7userderwelt"
+    Private strAdminPasswort As String = String.Empty
     Private blnAdminAbfrageModus As Boolean = False
 
 

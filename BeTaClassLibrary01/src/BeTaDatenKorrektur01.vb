@@ -1085,7 +1085,7 @@ Public Class BeTaDatenKorrektur01
     Private lblAdminPasswort As New Label
     Private txtAdminPasswort As New TextBox
     Private WithEvents butAdminLogIn As New Button
-    Private strAdminPasswort As String = "<ADMIN_MASTER_PASSWORD>"
+    Private strAdminPasswort As String = String.Empty
     Private blnAdminAbfrageModus As Boolean = False
     Private blnRFIDAnfang As Boolean = True
 
@@ -1192,7 +1192,7 @@ Public Class BeTaDatenKorrektur01
         intAnzahl = rowsPersonal.GetUpperBound(0) + 1
 
         cboAdmins.Items.Clear()
-        cboAdmins.Items.Add(New MyCboItem(My.Resources.TexteAllgemein.strAdminWaehlen, 0, "<ADMIN_MASTER_PASSWORD>"))
+        cboAdmins.Items.Add(New MyCboItem(My.Resources.TexteAllgemein.strAdminWaehlen, 0, String.Empty))
         If intAnzahl > 0 Then
             For intZaehler = 0 To intAnzahl - 1
                 cboAdmins.Items.Add(New MyCboItem(Zusatzfunktionen.AuslesenRows(rowsPersonal, intZaehler, "Vorname") & " " & Zusatzfunktionen.AuslesenRows(rowsPersonal, intZaehler, "Name"), 0, Zusatzfunktionen.AuslesenRows(rowsPersonal, intZaehler, "Passwort")))
@@ -1210,7 +1210,7 @@ Public Class BeTaDatenKorrektur01
     End Sub
 
     Private Sub butAdminLogIn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butAdminLogIn.Click
-        If strAdminPasswort = txtAdminPasswort.Text Then
+        If cboAdmins.SelectedIndex > 0 AndAlso strAdminPasswort = txtAdminPasswort.Text Then
             panAbdeckung.Visible = False
             Me.AcceptButton = Nothing
         Else
