@@ -542,7 +542,7 @@ Public Class frmKonverterEinstellungen
         Try
             PersonalLeseEintrag = dttblBeTa6.Select(Selektionstext, Sortierfolge)
         Catch Ex As Exception
-            Return Ergebnis
+            Return False
         End Try
 
         ' GetUpperBound(0) + 1 is the row count. For an empty result the upper bound is -1, so the
@@ -643,7 +643,7 @@ Public Class frmKonverterEinstellungen
         Try
             KultutrLeseEintrag = dttblBeTa6.Select(Selektionstext, Sortierfolge)
         Catch Ex As Exception
-            Return Ergebnis
+            Return False
         End Try
 
         Dim lngAnzahl As Integer = KultutrLeseEintrag.GetUpperBound(0) + 1
@@ -749,7 +749,7 @@ Public Class frmKonverterEinstellungen
         Try
             StandorteLeseEintrag = dttblBeTa6.Select(Selektionstext, Sortierfolge)
         Catch Ex As Exception
-            Return Ergebnis
+            Return False
         End Try
 
         Dim lngAnzahl As Integer = StandorteLeseEintrag.GetUpperBound(0) + 1
@@ -842,7 +842,7 @@ Public Class frmKonverterEinstellungen
         Try
             StdTaetigkeitenLeseEintrag = dttblBeTa6.Select(Selektionstext, Sortierfolge)
         Catch Ex As Exception
-            Return Ergebnis
+            Return False
         End Try
 
         ' As in the other tables, an empty StdTaetigkeiten table gives a count of 0 and only the
@@ -937,7 +937,7 @@ Public Class frmKonverterEinstellungen
         Try
             TaetigkeitenLeseEintrag = dttblBeTa6.Select(Selektionstext, Sortierfolge)
         Catch Ex As Exception
-            Return Ergebnis
+            Return False
         End Try
 
         '''Damit die KopfID nicht aus den vorhandenen Daten erstellt werden muss, wird jeder Eintrag als
@@ -1026,7 +1026,7 @@ Public Class frmKonverterEinstellungen
         Try
             StandortZuordnungLeseEintrag = dttblBeTa6.Select(Selektionstext, Sortierfolge)
         Catch Ex As Exception
-            Return Ergebnis
+            Return False
         End Try
 
 
@@ -1106,7 +1106,7 @@ Public Class frmKonverterEinstellungen
         Try
             StandortVerteilungenErgaenzungLeseEintrag = dttblBeTa7.Select(Selektionstext, Sortierfolge)
         Catch Ex As Exception
-            Return Ergebnis
+            Return False
         End Try
 
         Dim lngAnzahl As Integer = StandortVerteilungenErgaenzungLeseEintrag.GetUpperBound(0) + 1
@@ -1185,7 +1185,7 @@ Public Class frmKonverterEinstellungen
         Try
             KulturStandortErgaenzungLeseEintrag = dttblBeTa7.Select(Selektionstext, Sortierfolge)
         Catch Ex As Exception
-            Return Ergebnis
+            Return False
         End Try
 
         Dim lngAnzahl As Integer = KulturStandortErgaenzungLeseEintrag.GetUpperBound(0) + 1
