@@ -231,11 +231,12 @@ Public Class clsMySQL
                 If retval.Length > 0 Then
                     retval = retval.Substring(0, retval.Length - 1)
                 End If
-                dbReader.Close()
             Catch ex As Exception
                 If blnDebugModus = True Then
                     MsgBox("Fehler :" & ex.ToString)
                 End If
+            Finally
+                dbReader.Close()
             End Try
 
         Catch ex As Exception

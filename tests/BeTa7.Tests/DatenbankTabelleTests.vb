@@ -26,6 +26,9 @@ Public Class DatenbankTabelleTests
             Assert.True(db.SQLSelect("Select * from werte Order By Nr", tab))
             Assert.Equal(2, tab.Rows.Count)
             Assert.Equal("zwei", tab.Rows(1)("Text"))
+            ' ein Lesefehler (NULL in der ersten Spalte) gibt die Verbindung wieder frei
+            Assert.Equal("", db.SQLCommand2("Select NULL"))
+            Assert.True(db.SQLCommand("DELETE FROM werte WHERE Nr = 1"))
             db.DBSchliessen()
         Finally
             TestBetriebLoeschen(strDB)
