@@ -501,10 +501,10 @@ Public Class BeTaDatenEingabe02
     End Sub
 
     ''' <summary>
-    ''' datAnzeigeDatum changes only when the calendar has focus. A date set in code, such as the
-    ''' last date restored at load, leaves it at its start value Now until the user picks a date.
+    ''' datAnzeigeDatum follows every date change, also a date set in code such as the last date
+    ''' restored at load, so scanned barcodes are looked up for the date the calendar shows.
     ''' </summary>
     Private Sub mocDatum_DateChanged(sender As Object, e As DateRangeEventArgs) Handles mocDatum.DateChanged
-        If mocDatum.Focused Then datAnzeigeDatum = mocDatum.SelectionStart
+        datAnzeigeDatum = mocDatum.SelectionStart
     End Sub
 End Class

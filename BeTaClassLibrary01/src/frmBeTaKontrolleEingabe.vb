@@ -21,10 +21,10 @@ Public Class frmBeTaKontrolleEingabe
 
   Dim blnTouchscreenModus As Boolean = False
   ''' <summary>
-  ''' The form's creation time is used when locations or cultures are looked up, while the areas and
-  ''' the rows use Eingabedaten.Datum.
+  ''' The entry's date, which both entry forms set before they create this form, is used when
+  ''' locations or cultures are looked up, as for the areas and the rows.
   ''' </summary>
-  Dim datAnzeigeDatum As Date = Now
+  Dim datAnzeigeDatum As Date = Eingabedaten.Datum
   Public Event AllesLoeschen()
   ''' <summary>
   ''' Setting the property applies the matching header and footer sizes at once.
@@ -149,14 +149,16 @@ Public Class frmBeTaKontrolleEingabe
         If lngTest > 100 And lngTest < 500 Then
           result = MsgBox(My.Resources.TexteAllgemein.Ueber100Eintraege, MsgBoxStyle.Information + MsgBoxStyle.OkCancel, "BeTa7-Warnung")
           If result = vbCancel Then
-            ' Close does not leave this method, so the rows below are still built after the form
-            ' has been asked to close.
+            ' Close does not leave this method, so it is left here; DatenSammelnUndAnzeigen then
+            ' sees the closed form and neither shows nor saves anything.
             Me.Close()
+            Exit Sub
           End If
         End If
         If lngTest > 500 Then
           MsgBox(My.Resources.TexteAllgemein.Ueber500Eintraege, MsgBoxStyle.Exclamation, "BeTa7-Warnung")
           Me.Close()
+          Exit Sub
         End If
 
 
@@ -884,9 +886,9 @@ Public Class frmBeTaKontrolleEingabe
 
     Next
 
-    ' After the loop lngLaufZeilen is one past the last row, so this line expects at least one row
-    ' to have been created.
-    panScrollAnzeige.Height = panZeile(lngLaufZeilen - 1).Top + panZeile(lngLaufZeilen - 1).Height
+    ' After the loop lngLaufZeilen is one past the last row. Without rows (a culture with no
+    ' location assigned) there is no row panel to measure.
+    If lngLaufZeilen > 1 Then panScrollAnzeige.Height = panZeile(lngLaufZeilen - 1).Top + panZeile(lngLaufZeilen - 1).Height
     panHauptAnzeige.Visible = True
 
 
@@ -1129,11 +1131,10 @@ Public Class frmBeTaKontrolleEingabe
 
   ''' <summary>
   ''' Saving comes first, then AllesLoeschen lets listeners clear their input, then the form closes.
-  ''' The event is raised even when an insert failed; the failure is only reported by the message
-  ''' box in TaetigkeitenSpeichern.
+  ''' When an insert failed, TaetigkeitenSpeichern reports it and the input and the form stay.
   ''' </summary>
   Private Sub SpeichernUndSchliessen()
-    TaetigkeitenSpeichern()
+    If Not TaetigkeitenSpeichern() Then Exit Sub
     RaiseEvent AllesLoeschen()
     Me.Close()
   End Sub
@@ -1155,10 +1156,12 @@ Public Class frmBeTaKontrolleEingabe
 
   ''' <summary>
   ''' Rows are always built. strEingabeModus decides whether they are shown or saved at once. Any
-  ''' value other than "Maus" or "Barcode" builds them but neither shows nor saves them.
+  ''' value other than "Maus" or "Barcode" builds them but neither shows nor saves them. When the
+  ''' form was closed while the rows were built (a warning about too many rows), nothing follows.
   ''' </summary>
   Public Sub DatenSammelnUndAnzeigen()
     AZTaetigkeitenDatenSammeln()
+    If IsDisposed Then Exit Sub
 
     Select Case strEingabeModus
       Case "Maus"
@@ -1221,7 +1224,7 @@ Public Class frmBeTaKontrolleEingabe
     End If
   End Sub
 
-  Private Sub TaetigkeitenSpeichern()
+  Private Function TaetigkeitenSpeichern() As Boolean
 
     Dim i As Integer
     Dim strDBSpeichern As String
@@ -1284,10 +1287,10 @@ Public Class frmBeTaKontrolleEingabe
 
     If Not blnEintragOK Then
       MsgBox(My.Resources.TexteAllgemein.strFehlerUebertragung, MsgBoxStyle.Exclamation, My.Resources.TexteAllgemein.strFehler)
-      Exit Sub
+      Return False
     End If
-
-  End Sub
+    Return True
+  End Function
 
   ''' <summary>
   ''' Doubles backslashes and single quotes inside a quoted SQL string. Example: it's becomes it''s,

@@ -105,6 +105,14 @@ Public Class EingabeKorrekturTests
         ' die angezeigte Kategorie Material ist angehakt
         Assert.True(f.clbAnzeige.GetItemChecked(4))
 
+        ' ein fehlgeschlagenes Speichern lässt Eingaben und Kontrollfenster stehen
+        Verbindung.SQLCommand("RENAME TABLE taetigkeiten TO taetigkeiten_weg")
+        Variablen01.KontrolleEingabe.cmdSpeichernKo.PerformClick()
+        Application.DoEvents()
+        Verbindung.SQLCommand("RENAME TABLE taetigkeiten_weg TO taetigkeiten")
+        Assert.True(Variablen01.KontrolleEingabe.Visible)
+        Assert.Equal(2, f.DatenPersonal.Datenauswahl.AnzahlDaten)
+
         Variablen01.KontrolleEingabe.cmdSpeichernKo.PerformClick()
         Application.DoEvents()
 
@@ -176,10 +184,10 @@ Public Class EingabeKorrekturTests
 
     ''' <summary>
     ''' Letztes Datum verwenden ohne gespeichertes Datum: beide Eingabefenster und die Korrektur
-    ''' öffnen mit heute.
+    ''' öffnen mit heute; mit gespeichertem Datum gelten gescannte Kulturen für dieses Datum.
     ''' </summary>
     <Fact>
-    Public Sub LetztesDatumOhneGespeichertesDatum_OeffnetMitHeute()
+    Public Sub LetztesDatumVerwenden_OeffnetMitHeuteOderDemGespeichertenDatum()
         Const strRegPfad As String = "Software\VALLELIN\BeTa7"
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(strRegPfad & "\Eingabe", False)
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(strRegPfad & "\Korrektur", False)
@@ -190,6 +198,14 @@ Public Class EingabeKorrekturTests
             f.Close()
             Dim b As BeTaDatenEingabe02 = Oeffnen(New BeTaDatenEingabe02)
             Assert.Equal(Today, b.mocDatum.SelectionStart)
+            b.Close()
+            ' Tomaten endeten vor 20 Tagen, das gespeicherte Datum liegt 30 Tage zurück
+            Verbindung.SQLCommand("UPDATE kulturen SET Kulturende = '" & Today.AddDays(-20).ToString("yyyy-MM-dd") & "' WHERE KulturID = 1001")
+            Microsoft.Win32.Registry.SetValue("HKEY_CURRENT_USER\" & strRegPfad & "\Eingabe", "LetztesDatum", Today.AddDays(-30).ToString("yyyy-MM-dd HH:mm:ss"))
+            b = Oeffnen(New BeTaDatenEingabe02)
+            Assert.Equal(Today.AddDays(-30), b.mocDatum.SelectionStart)
+            Scannen(b, "100001")
+            Assert.Equal(1, b.DatenauswahlKulturen.AnzahlDaten)
             b.Close()
             Dim k As BeTaDatenKorrektur01 = Oeffnen(New BeTaDatenKorrektur01 With {.Modus = 0})
             Assert.Equal({Today, Today}, {CDate(k.txtZRAnfang.Text), CDate(k.txtZREnde.Text)})
@@ -253,6 +269,18 @@ Public Class EingabeKorrekturTests
         Dim dt As DataTable = Zeilen(Verbindung, "SELECT StandortID,MaterialID FROM taetigkeiten")
         Assert.Equal(1, dt.Rows.Count)
         Assert.Equal(1001, CInt(dt.Rows(0)("StandortID")))
+
+        ' ohne Kontrollfenster: Abbrechen bei der Warnung über 100 Zeilen (11 x 10) schreibt nichts
+        Variablen01.Einstellungen.KontrollfensterZeigenMaus = False
+        For i As Integer = 1 To 11 : f.DatenPersonal.Datenauswahl.Add(2000 + i, "P" & i) : Next
+        For i As Integer = 1 To 10 : f.DatenKulturen.Datenauswahl.Add(3000 + i, "K" & i) : Next
+        f.DatenTaetigkeiten.Datenauswahl.Add(1001, "Gießen")
+        f.cboZeitdauerStunden.SelectedIndex = 1
+        Antwort = DialogResult.Cancel
+        f.cmdSpeichern.PerformClick()
+        Application.DoEvents()
+        Assert.Equal(1, Zeilen(Verbindung, "SELECT * FROM taetigkeiten").Rows.Count)
+        Assert.Equal(11, f.DatenPersonal.Datenauswahl.AnzahlDaten)
     End Sub
 
 #End Region
@@ -330,6 +358,22 @@ Public Class EingabeKorrekturTests
         Assert.Equal(4.0, dt.Select("MaterialID = 1001").Sum(Function(r) CDbl(r("MaterialMenge"))), 3)
         Assert.Equal(2.0, dt.Select("MaterialID = 1002").Sum(Function(r) CDbl(r("MaterialMenge"))), 3)
         Assert.Equal(2, dt.Select("KulturID = 1002").Length)
+
+        ' vorgestern gehörten beide Kulturen zum Standort, Gurken nur bis gestern
+        Verbindung.SQLCommand("UPDATE kulturstandorte SET Ende = '" & Today.AddDays(-1).ToString("yyyy-MM-dd") & "' WHERE KulturID = 1002")
+        For Each strCode As String In {"980003", "200001", "300001", "400001", "999120", "910001"}
+            Scannen(f, strCode)
+        Next
+        Assert.Equal(2, Zeilen(Verbindung, "SELECT * FROM taetigkeiten WHERE Datum = '" & Today.AddDays(-2).ToString("yyyy-MM-dd") & "'").Rows.Count)
+
+        ' eine Kultur ohne Standort: das Kontrollfenster öffnet ohne Zeilen
+        Verbindung.SQLCommand("INSERT INTO kulturen (KulturID,Kulturname,Barcode,Kulturbeginn) VALUES (1003,'Salat',100003,'2020-01-01')")
+        Variablen01.Einstellungen.KontrollfensterZeigenBarcode = True
+        Variablen01.Einstellungen.KontrollfensterAutoSpeichernBarcode = False
+        For Each strCode As String In {"200001", "100003", "400001", "999120", "910001"}
+            Scannen(f, strCode)
+        Next
+        Assert.True(Variablen01.KontrolleEingabe.Visible)
     End Sub
 
     ''' <summary>Zurücksetzen, Kategorie leeren und ungültige Codes.</summary>
