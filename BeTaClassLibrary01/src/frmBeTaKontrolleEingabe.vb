@@ -149,15 +149,16 @@ Public Class frmBeTaKontrolleEingabe
         If lngTest > 100 And lngTest < 500 Then
           result = MsgBox(My.Resources.TexteAllgemein.Ueber100Eintraege, MsgBoxStyle.Information + MsgBoxStyle.OkCancel, "BeTa7-Warnung")
           If result = vbCancel Then
-            ' Close does not leave this method, so it is left here; DatenSammelnUndAnzeigen then
-            ' sees the closed form and neither shows nor saves anything.
-            Me.Close()
+            ' Like Back: the placeholders added above are removed and the form closes. Closing does
+            ' not leave this method, so it is left here; DatenSammelnUndAnzeigen then sees the
+            ' closed form and neither shows nor saves anything.
+            cmdZurueck_Click(Nothing, Nothing)
             Exit Sub
           End If
         End If
         If lngTest > 500 Then
           MsgBox(My.Resources.TexteAllgemein.Ueber500Eintraege, MsgBoxStyle.Exclamation, "BeTa7-Warnung")
-          Me.Close()
+          cmdZurueck_Click(Nothing, Nothing)
           Exit Sub
         End If
 

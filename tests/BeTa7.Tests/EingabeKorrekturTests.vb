@@ -281,6 +281,7 @@ Public Class EingabeKorrekturTests
         Application.DoEvents()
         Assert.Equal(1, Zeilen(Verbindung, "SELECT * FROM taetigkeiten").Rows.Count)
         Assert.Equal(11, f.DatenPersonal.Datenauswahl.AnzahlDaten)
+        Assert.Equal(0, f.DatenStandorte.Datenauswahl.AnzahlDaten)
     End Sub
 
 #End Region
